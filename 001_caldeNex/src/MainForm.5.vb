@@ -1,0 +1,710 @@
+Imports DevExpress.XtraBars
+Imports DevExpress.XtraEditors
+Imports Microsoft.Win32
+Imports caldeNex.Cloud.Management
+Imports caldeNex.Cloud.Management.Common
+Imports caldeNex.Cloud.Management.CRM
+Imports caldeNex.Cloud.Management.Workflow
+Imports caldeNex.HO
+Imports caldeNex.Cloud.Management.Messaging
+Imports caldeNex.RT
+Imports DevExpress.Utils
+Imports System.ServiceModel
+Imports System.ServiceModel.Channels
+Imports caldeNex.SPED
+Imports caldeNex.Cloud.Management.Sales
+
+Partial Public Class MainForm
+    Inherits DevExpress.XtraEditors.XtraForm
+
+#Region "Kontrole"
+#End Region
+
+#Region "Deklaracije pomocnih varijabli"
+
+#Region "FileWatchers"
+#End Region
+
+#Region "Ukrcavanje aplikacija"
+
+#End Region
+
+#End Region
+
+#Region "Ngenisanje"
+
+    'Delegati
+    Private Delegate Sub ExecuteNGENDelegat()
+    Private Delegate Sub UpdateUIDelegat(ByVal Procenat As Integer, ByVal Kraj As Boolean)
+
+    ''' <summary>
+    ''' Carries the timer reference so the end-of-work code can stop it. The enabled flag makes sure
+    ''' it is stopped only once.
+    ''' </summary>
+    Public Class TimerState
+        Public counter As Integer = 0
+        Public tmr As System.Threading.Timer = Nothing
+        Public enabled As Boolean = False
+    End Class
+
+
+    Private Sub Ngenisanje(ByVal iRowIndex As Integer, ImeAplikacije As String, novaVerzija As String)
+
+        _tmrRowIndex = iRowIndex
+        _zaTimerKraj = False
+
+        ' The timer adds one per second, so with a maximum of 600 the bar is full after 600 ticks
+        ' (10 minutes), or sooner when the end flag is raised.
+        Me.RepositoryItemProgressBar1.Maximum = 600
+        Me.AdvBand.SetRowCellValue(iRowIndex, Me.colSlikaNaziv, 1)
+        Dim tmpStatus As String
+        If lblJezik.Text = "English" Then
+            tmpStatus = "Optimizacija EDI u toku..."
+            btnGO.Text = "Osvježavanje..."
+        Else
+            tmpStatus = "Update in progress..."
+            btnGO.Text = tmpStatus
+        End If
+
+        Me.AdvBand.SetRowCellValue(iRowIndex, Me.colStatus, tmpStatus)
+
+        Dim bAdmin As Boolean = clsRun.IsRunningAsAdmin()
+        Dim canElevate As Boolean = clsRun.CanElevateToAdmin()
+        ' Without admin rights or the ability to elevate, the work goes to the helper service
+        ' through a request file. That path has no completion callback, so it ends only when
+        ' fswNgen sees ngenisi.txt deleted.
+        If bAdmin Or canElevate Then
+            Dim di As New ExecuteNGENDelegat(AddressOf BeginNgenisanje)
+            di.BeginInvoke(New AsyncCallback(AddressOf NgenisanjeCallBack), di)
+        Else
+            Dim di As New ExecuteNGENDelegat(AddressOf BeginNgenisanjePrekoWinServisa)
+            di.BeginInvoke(Nothing, Nothing)
+        End If
+
+        'setup the lokal timer
+        ts = New TimerState
+        Dim tsCallback As New System.Threading.TimerCallback(AddressOf LokalniTimerTick)
+        ' Ticks come on a thread-pool thread: the first after 1000 ms, then every 1000 ms.
+        Dim tmr As New System.Threading.Timer(tsCallback, ts, 1000, 1000)
+
+        'save the reference of the timer in it own state object
+        ts.tmr = tmr
+
+        'initialize the counter for the lokal timer
+        ts.counter = 1
+        ts.enabled = True
+
+    End Sub
+
+    Private Sub BeginNgenisanjePrekoWinServisa()
+        ' The watcher is set up before ngenisi.txt is written so that the file's deletion can be
+        ' seen.
+        PripremiSeZaServisNgenisanja()
+
+        Dim pathToNgen As String = Environment.SystemDirectory
+        Dim platforma As String = "i386"
+        Dim putDoServe As String = ""
+
+        Dim regKey As Microsoft.Win32.RegistryKey = Nothing
+
+        ' The framework path is built from the root of the system drive. For example,
+        ' "C:\Windows\system32" gives "C:\", which becomes
+        ' "C:\Windows\Microsoft.NET\Framework64\v4.0.30319\ngen" on a 64-bit OS with a 64-bit app,
+        ' and the Framework folder otherwise.
+        pathToNgen = System.IO.Path.GetPathRoot(pathToNgen)
+        If VerzijaOSa() = "x64" And bIs64bitApp Then
+            pathToNgen = pathToNgen & "Windows\Microsoft.NET\Framework64\v4.0.30319\ngen"
+            platforma = "x64"
+        Else
+            pathToNgen = pathToNgen & "Windows\Microsoft.NET\Framework\v4.0.30319\ngen"
+        End If
+
+        'Pretrazi Current User sekciju
+        Try
+            ' The HKCU path is tried first and HKLM only when it is empty. A missing key or value
+            ' throws inside the Try and is treated as an empty path.
+            regKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\e-Line\LineWin", False)
+            putDoServe = regKey.GetValue("ApplicationPath").ToString
+        Catch ex As Exception
+            putDoServe = String.Empty
+        End Try
+        If regKey IsNot Nothing Then
+            regKey.Close()
+        End If
+
+
+        If String.IsNullOrEmpty(putDoServe) Then
+            'Pretrazi LocalMachine sekciju
+            Try
+                regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\e-Line\LineWin", False)
+                putDoServe = regKey.GetValue("ApplicationPath").ToString
+
+                'Replaceovanje Program files (x86) sa Program Files
+                Dim pom As String = putDoServe
+                If ModPomocneFunkcije.VerzijaOSa() = "x64" Then
+                    If pom.Contains("(x86)") Then
+                        ' Drops " (x86)" including the space before it. For example, "C:\Program
+                        ' Files (x86)\LineWin\" becomes "C:\Program Files" & "\LineWin\", which
+                        ' gives "C:\Program Files\LineWin\".
+                        Dim stari As String = pom.Substring(0, pom.IndexOf("(") - 1)
+                        Dim novi As String = pom.Substring(pom.IndexOf(")") + 1)
+                        pom = stari & novi
+                        putDoServe = pom
+                    End If
+                End If
+
+            Catch ex As Exception
+                putDoServe = String.Empty
+            End Try
+            If regKey IsNot Nothing Then
+                regKey.Close()
+            End If
+        End If
+
+        If Not putDoServe.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
+            putDoServe = putDoServe & "\"
+        End If
+
+        If Not String.IsNullOrWhiteSpace(putDoServe) Then
+            If Not putDoServe.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
+                putDoServe = putDoServe & "\"
+            End If
+            Dim cmdLine As String = """" & pathToNgen & """"
+            cmdLine = cmdLine & " install "
+            cmdLine = cmdLine & """" & putDoServe & "LineWin.exe" & """"
+
+            Dim cttr As String = putDoServe & "NG.bat"
+
+            Try
+                System.IO.File.WriteAllText(cttr, cmdLine)
+            Catch ex As Exception
+
+            End Try
+
+        End If
+
+        Try
+            ' The request file holds two lines: the application folder ending in a backslash, then
+            ' the platform, either i386 or x64.
+            System.IO.File.WriteAllText(putDoFajlaNgen & "ngenisi.txt", putDoServe & Environment.NewLine & platforma)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+
+    Private Sub PripremiSeZaServisNgenisanja()
+        Try
+            dir_Provjere = New System.IO.DirectoryInfo(putDoFajlaAzuriranja)
+            If dir_Provjere.Exists Then
+                fswNgen = New System.IO.FileSystemWatcher
+                fswNgen.Path = putDoFajlaNgen
+                fswNgen.Filter = "ngenisi.txt"
+                fswNgen.IncludeSubdirectories = False
+                fswNgen.EnableRaisingEvents = True
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub fswNgen_Deleted(sender As Object, e As System.IO.FileSystemEventArgs) Handles fswNgen.Deleted
+        _zaTimerKraj = True
+        gSekundi = 1
+        Me.AdvBand.SetRowCellValue(0, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
+        If _tmrRowIndex <> Int32.MinValue Then
+            Me.AdvBand.SetRowCellValue(_tmrRowIndex, colStatus, "OK (" & curUpdateVerzija & ")")
+        End If
+    End Sub
+    Private Sub BeginNgenisanje()
+
+        Dim pathToNgen As String = Environment.SystemDirectory
+        Dim putDoServe As String
+
+        pathToNgen = System.IO.Path.GetPathRoot(pathToNgen)
+        If VerzijaOSa() = "x64" And bIs64bitApp Then
+            pathToNgen = pathToNgen & "Windows\Microsoft.NET\Framework64\v4.0.30319\ngen"
+        Else
+            pathToNgen = pathToNgen & "Windows\Microsoft.NET\Framework\v4.0.30319\ngen"
+        End If
+
+
+        'Pretrazi Current User sekciju
+        Dim regKey As Microsoft.Win32.RegistryKey = Nothing
+        Try
+            regKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\e-Line\LineWin", False)
+            putDoServe = regKey.GetValue("ApplicationPath").ToString
+        Catch ex As Exception
+            putDoServe = String.Empty
+        End Try
+        If regKey IsNot Nothing Then
+            regKey.Close()
+        End If
+
+        If String.IsNullOrEmpty(putDoServe) Then
+            'Pretrazi LocalMachine sekciju
+            Try
+                regKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\e-Line\LineWin", False)
+                putDoServe = regKey.GetValue("ApplicationPath").ToString
+
+
+                'Replaceovanje Program files (x86) sa Program Files
+                Dim pom As String = putDoServe
+                If ModPomocneFunkcije.VerzijaOSa() = "x64" Then
+                    If pom.Contains("(x86)") Then
+                        Dim stari As String = pom.Substring(0, pom.IndexOf("(") - 1)
+                        Dim novi As String = pom.Substring(pom.IndexOf(")") + 1)
+                        pom = stari & novi
+                        putDoServe = pom
+                    End If
+                End If
+
+
+            Catch ex As Exception
+                putDoServe = String.Empty
+            End Try
+            If regKey IsNot Nothing Then
+                regKey.Close()
+            End If
+        End If
+
+        'Oprez
+        If Not String.IsNullOrWhiteSpace(putDoServe) Then
+            If Not putDoServe.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
+                putDoServe = putDoServe & "\"
+            End If
+
+            ' The batch file holds a single line: "<ngen>" install "<folder>LineWin.exe".
+            Dim cmdLine As String = """" & pathToNgen & """"
+            cmdLine = cmdLine & " install "
+            cmdLine = cmdLine & """" & putDoServe & "LineWin.exe" & """"
+
+            Dim cttr As String = putDoServe & "NG.bat"
+            Dim batCreated As Boolean = False
+
+            Dim NGProcess As New Process
+
+            'Problem je kod winServiceNG batch fajla.
+            'Ne moze da kreira bat fajl zbog toga sto nema adminis.prava
+            'Napravio sam "hack" i na taj nacin zaobisao ovaj problem.
+            Try
+                System.IO.File.WriteAllText(cttr, cmdLine)
+                batCreated = True
+            Catch ex As Exception
+
+            End Try
+
+            If batCreated Then
+                NGProcess.StartInfo.FileName = cttr
+                If System.Environment.OSVersion.Version.Major >= 6 Then    ' Windows Vista or higher
+                    ' The runas verb only takes effect with UseShellExecute = True.
+                    NGProcess.StartInfo.Verb = "runas"
+                Else
+                    ' No need to prompt for elevation
+                End If
+
+                NGProcess.StartInfo.UseShellExecute = True
+                NGProcess.StartInfo.CreateNoWindow = True
+                NGProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                Try
+                    ' WaitForExit keeps this worker busy until ngen finishes, so
+                    ' NgenisanjeCallBack runs only after that. If Start throws, for example
+                    ' because the elevation prompt is declined, the exception is swallowed and the
+                    ' callback still writes the OK status.
+                    Dim ngstarted As Boolean = NGProcess.Start
+                    If (ngstarted) Then
+                        NGProcess.WaitForExit()
+                    End If
+                Catch ex As Exception
+
+                End Try
+            End If
+        End If
+
+    End Sub
+
+    Private Sub NgenisanjeCallBack(ByVal rezultat As IAsyncResult)
+        ' This runs on a pool thread. It only raises _zaTimerKraj, and the next timer tick
+        ' finishes the UI.
+        _zaTimerKraj = True
+        gSekundi = 1
+        Me.AdvBand.SetRowCellValue(0, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
+        ' The status cell is written only when _tmrRowIndex is not Int32.MinValue.
+        If _tmrRowIndex <> Int32.MinValue Then
+            Me.AdvBand.SetRowCellValue(_tmrRowIndex, colStatus, "OK (" & curUpdateVerzija & ")")
+        End If
+    End Sub
+
+    Private Sub LokalniTimerTick()
+        Dim i As New UpdateUIDelegat(AddressOf UpdateNGENProgress)
+        gSekundi += 1
+        ' Invoke runs UpdateNGENProgress synchronously on the timer thread, not on the UI thread.
+        i.Invoke(gSekundi, _zaTimerKraj)
+    End Sub
+    Private Sub UpdateNGENProgress(ByVal Procenat As Integer, ByVal JeLiKraj As Boolean)
+        If JeLiKraj Then
+
+
+            ' The end state is marshalled to the UI thread with Procenat 0, because only the end
+            ' flag matters there.
+            If btnGO.InvokeRequired Then
+                Dim d As New UpdateUIDelegat(AddressOf UpdateNGENProgress)
+                btnGO.Invoke(d, New Object() {0, True})
+            Else
+                Me.AdvBand.SetRowCellValue(_tmrRowIndex, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
+
+                btnGO.Enabled = True
+                If lblJezik.Text = "English" Then btnGO.Text = "POKRENI..." Else btnGO.Text = "START..."
+                ' Removing the progress editor and clearing every row resets the grid to its idle
+                ' look, ready for the next check.
+                Me.colSlikaNaziv.ColumnEdit = Nothing
+                For rowc As Integer = 0 To Me.AdvBand.RowCount - 1
+                    Me.AdvBand.SetRowCellValue(rowc, Me.colSlikaNaziv, String.Empty)
+                Next
+
+                ' Setting both times to Infinite stops further ticks. The flag keeps a later end
+                ' tick from doing this again.
+                If ts.enabled Then
+                    ts.enabled = False
+                    ts.tmr.Change(System.Threading.Timeout.Infinite, System.Threading.Timeout.Infinite)
+                End If
+            End If
+
+        Else
+            Me.AdvBand.SetRowCellValue(_tmrRowIndex, Me.colSlikaNaziv, gSekundi)
+        End If
+    End Sub
+
+#End Region
+
+#Region "Browsanje"
+
+    Private Sub BrowsanjeAsync()
+        Dim di As New ExecuteNGENDelegat(AddressOf BeginBrowsanje)
+        di.BeginInvoke(Nothing, Nothing)
+    End Sub
+
+    'Delegati
+    Private Delegate Sub UpdateUIBrowsersDelegat()
+    Private Sub BeginBrowsanje()
+
+        ' WebBrowser must be navigated on the UI thread, so the call from the pool thread is
+        ' re-invoked there. False means navigate in place rather than in a new window.
+        If Me.RSSBrowser.InvokeRequired Then
+            Dim d As New UpdateUIBrowsersDelegat(AddressOf BeginBrowsanje)
+            Me.RSSBrowser.Invoke(d)
+        Else
+            Me.RSSBrowser.Navigate("https://www.portal.example/ba/RSSNewsFeed", False)
+            Me.OglasiBrowser.Navigate("https://www.portal.example/ba/PregledOglasa", False)
+        End If
+    End Sub
+
+#End Region
+
+#Region "Provjera za novom verzijom aplikacija"
+
+    Private Sub ProvjeriNoveVerzijeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProvjeriNoveVerzijeToolStripMenuItem.Click
+        ProvjeraNoveVerzijeAplikacije()
+    End Sub
+
+    Private Sub ProvjeraNoveVerzijeAplikacije()
+
+        ' Only one update check runs at a time. The flag is set after the worker thread starts.
+        If bVecProvjeravamNovuVerziju Then Exit Sub
+        If Me.GCAplikacije.InvokeRequired Then
+            Dim d As New UpdateUIBrowsersDelegat(AddressOf ProvjeraNoveVerzijeAplikacije)
+            Me.GCAplikacije.Invoke(d)
+            Exit Sub
+        End If
+
+
+        'Ako grid nije aktivan("POKRENI") onda se ne bi trebalo izvrsavati
+        'Ova provjera je tu da se grid ne reloada kod OneDrive azuriranja(pri pokretanju svaki fajl odradi event)
+        If (btnGO.Text = "POKRENI..." Or btnGO.Text = "START...") = False Then Exit Sub
+
+        'Provjeri nove verzije
+        'Prosljedio informaciju da je u pitanju x64 app
+        Me.colSlikaNaziv.ColumnEdit = Me.RepositoryItemProgressBar1
+
+        Dim pu As New clsPowerUpdate(Me, bIs64bitApp)
+        PowerUpdateThread = New Threading.Thread(AddressOf pu.PozoviPowerUpdate)
+        PowerUpdateThread.Name = "PowerUpdate"
+        ' As a background thread it does not keep the process alive when the form closes.
+        PowerUpdateThread.IsBackground = True
+        PowerUpdateThread.Start()
+        bVecProvjeravamNovuVerziju = True
+
+    End Sub
+
+#End Region
+
+
+    Private Delegate Sub CitanjePorukeDelegat(ByVal kontakt As String, ByVal poruka As String, koSaljePoruku As String)
+    Private Delegate Sub UpdateStatusaKontakta(ByVal kontrola As ListaKorisnika, ByVal status As Boolean)
+    Private Delegate Sub UpdateZutiStatusUI(ByVal kontrola As ListaKorisnika)
+    Private Delegate Sub UpdateUiContactPanel(ByVal arr As ArrayList)
+    Private Delegate Sub ServerStatusDelegat(ByVal Status As Byte)
+    Private Delegate Sub ProvjeraStatusaKontakta()
+
+    Friend Sub PorukiceReplyCallback(Poruka As String, KomeOdgovaras As String, pratiTred As String)
+
+    End Sub
+
+#Region "Prijatelji - zahtjevi prijatelji"
+
+    Public Sub DonesiListuNovihZahtjeva(ByVal msg As String, ByVal DS As DataSet)
+
+    End Sub
+
+    Private Sub btnNoviPrijatelj_Click(sender As Object, e As EventArgs) Handles btnNoviPrijatelj.Click
+        txtKorisnickoIme.Text = ""
+        txtEmail.Text = ""
+        Me.GridNoviZahtjevi.Visible = False
+        Me.pnlIstorijaPorukica.Visible = False
+        GCPretragaZahtjeva.DataSource = Nothing
+
+        GCNoviZahtjev.Location = New Point(304, 62)
+        GCNoviZahtjev.Visible = True
+        GCNoviZahtjev.BringToFront()
+        txtKorisnickoIme.Focus()
+        txtKorisnickoIme.SelectAll()
+
+    End Sub
+
+    Private Sub btnTraziKorisnike_Click(sender As Object, e As EventArgs) Handles btnTraziKorisnike.Click
+        ' "%" stands for "any" when a field is left empty. At least one of the two fields must be
+        ' filled.
+        Dim Username As String = "%"
+        Dim Email As String = "%"
+
+        If Not String.IsNullOrWhiteSpace(txtKorisnickoIme.Text) Then
+            Username = txtKorisnickoIme.Text
+        End If
+        If Not String.IsNullOrWhiteSpace(txtEmail.Text) Then
+            Email = txtEmail.Text
+        End If
+
+        If Username = "%" And Email = "%" Then
+
+            If lblJezik.Text = "English" Then
+                WarningMessage("Morate upisati korisničko ime ili e-mail korisnika kojeg tražite!")
+            Else
+                WarningMessage("Please enter Username or e-mail!")
+            End If
+            Exit Sub
+        End If
+
+        Dim msvcComm As New caldeNex.Cloud.Management.Common.CloudCommonClient
+        msvcComm.ClientCredentials.UserName.UserName = gUserName
+        msvcComm.ClientCredentials.UserName.Password = gPassword
+        msvcComm.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetManagementURI("CloudCommon"))
+
+        Dim dataSet As New DataSet("ListaUsera")
+        Dim komentar As String = String.Empty
+        Try
+            ' If the call throws, dataSet keeps the empty instance created above, which has zero
+            ' tables, and the grid is cleared.
+            dataSet = msvcComm.TraziPrijateljeZahtjev(Username, Email)
+            msvcComm.Close()
+        Catch ex As Exception
+            WarningMessage(ex.Message)
+
+        End Try
+
+        If dataSet.Tables.Count > 0 Then
+            ' More than five matches is rejected. For example, six rows leave the grid empty
+            ' instead of showing them.
+            If dataSet.Tables.Item(0).Rows.Count > 5 Then
+                If lblJezik.Text = "English" Then
+                    WarningMessage("Vaša pretraga je vratila previše korisnika! Probajte suziti pretragu pa pokušajte ponovo.")
+                Else
+                    WarningMessage("Your request return to many users! Please narow the search and try again.")
+                End If
+                GCPretragaZahtjeva.DataSource = Nothing
+            Else
+                GCPretragaZahtjeva.DataSource = dataSet.Tables(0)
+            End If
+        Else
+            GCPretragaZahtjeva.DataSource = Nothing
+        End If
+
+    End Sub
+
+    Private Sub btnOtkaziZahtjev_Click(sender As Object, e As EventArgs) Handles btnOtkaziZahtjev.Click
+        Me.GCNoviZahtjev.Visible = False
+    End Sub
+
+    Private Sub btnPosaljiZahtjev_Click(sender As Object, e As EventArgs) Handles btnPosaljiZahtjev.Click
+        If gvPretragaZahtjeva.RowCount = 0 Then
+            If lblJezik.Text = "English" Then
+                WarningMessage("Selektirajte korisnika kojem želite poslati zahtjev!")
+            Else
+                WarningMessage("Select user you want to send Friend Request!")
+            End If
+            Exit Sub
+        End If
+
+        ' A negative handle means no data row is focused.
+        If gvPretragaZahtjeva.FocusedRowHandle < 0 Then
+            If lblJezik.Text = "English" Then
+                WarningMessage("Selektirajte korisnika kojem želite poslati zahtjev!")
+            Else
+                WarningMessage("Select user you want to send Friend Request!")
+            End If
+            Exit Sub
+        End If
+
+        Dim msvcComm As New caldeNex.Cloud.Management.Common.CloudCommonClient
+        msvcComm.ClientCredentials.UserName.UserName = gUserName
+        msvcComm.ClientCredentials.UserName.Password = gPassword
+        msvcComm.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetManagementURI("CloudCommon"))
+
+        Dim komentar As String = String.Empty
+        Try
+            komentar = msvcComm.PosaljiRequest(gUserName, gvPretragaZahtjeva.GetFocusedRowCellValue(colZahtjevUSERID))
+            msvcComm.Close()
+
+            ' An empty reply means the request was accepted. Any other text is the service's
+            ' reason and is shown as is.
+            If komentar = "" Then
+                Me.GCNoviZahtjev.Visible = False
+                If lblJezik.Text = "English" Then
+                    WarningMessage("Zahtjev poslan za " & gvPretragaZahtjeva.GetFocusedRowCellValue(colZahtjevImePrezime))
+                Else
+                    WarningMessage("Request sent " & gvPretragaZahtjeva.GetFocusedRowCellValue(colZahtjevImePrezime))
+                End If
+
+            Else
+                WarningMessage(komentar)
+            End If
+
+        Catch ex As Exception
+            WarningMessage(ex.Message)
+        End Try
+
+    End Sub
+
+#End Region
+
+    Private WithEvents wSVCCommon As Cloud.Management.Common.CloudCommonClient
+
+    Private Sub PrikaziStatusChatServera(ByVal Status As Byte)
+
+    End Sub
+
+    Private Sub PrikaziIstorijuChata(ByVal zaKoga As String)
+        Me.trenutniKontakt = zaKoga
+
+        Me.GCNoviZahtjev.Visible = False
+        Me.GridNoviZahtjevi.Visible = False
+        Me.pnlIstorijaPorukica.Location = New Point(304, 66)
+        Me.pnlIstorijaPorukica.Visible = True
+        Me.pnlIstorijaPorukica.BringToFront()
+
+        textPoruke.Text = String.Empty
+        textPoruke.Select()
+        textPoruke.Focus()
+        ' With this set, Enter sends the message while the chat panel is open.
+        Me.AcceptButton = Me.btnPosaljiPoruku
+        Me.rtbPoruke.Clear()
+
+        ' The file name is the contact, then a four-digit year, then a two-digit month, then
+        ' ".txt". The month is padded, so month 3 becomes "03". Only the current month's history
+        ' is loaded.
+        Dim mesec As String = DateAndTime.Month(Now)
+        If mesec.Length = 1 Then mesec = "0" & mesec
+
+        Dim godina As String = DateAndTime.Year(Now) & mesec
+        Dim pom As String = zaKoga & godina & ".txt"
+        Try
+            Dim fajlSource As String = System.IO.File.ReadAllText(gMyDocFolder & pom)
+            ' Pipe characters (Chr 124) in the stored history are shown as spaces.
+            fajlSource = fajlSource.Replace(Chr(124), Chr(32))
+
+            Me.rtbPoruke.Text = fajlSource
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+#Region "Azuriranje aplikacija preko OneDrive-a"
+
+    Private Sub SlusajFajlAzuriranja()
+        Try
+            dir_Provjere = New System.IO.DirectoryInfo(putDoFajlaAzuriranja)
+            If dir_Provjere.Exists Then
+                fswIn = New System.IO.FileSystemWatcher
+                fswIn.Path = putDoFajlaAzuriranja
+                fswIn.Filter = "AzurirajMe.txt"
+                fswIn.IncludeSubdirectories = False
+                fswIn.EnableRaisingEvents = True
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub fswIn_Changed(sender As Object, e As System.IO.FileSystemEventArgs) Handles fswIn.Changed
+        'Dodao sam sleep kako bi se mreza "odmorila" sekundu ako je bio problem
+        Dim tmstp = DateTime.Now
+        tmstp = tmstp.AddSeconds(1)
+        ' This busy-wait blocks the watcher's thread for about one second.
+        Do
+            'Do Nothing
+        Loop While DateTime.Now <= tmstp
+
+        PopulateZaKorisnika()
+        ProvjeraNoveVerzijeAplikacije()
+        Try
+            ' The trigger file is removed after the reload and the check. A failed delete is
+            ' ignored.
+            IO.File.Delete(putDoFajlaAzuriranja & "AzurirajMe.txt")
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+#End Region
+
+    Private Sub chkx64_CheckedChanged(sender As Object, e As EventArgs) Handles chkx64.CheckedChanged
+        ' isLoading prevents writing to the registry while the checkbox is being set from stored
+        ' settings.
+        If isLoading Then Exit Sub
+
+        Dim regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, True)
+        Dim jeLi As Short
+        If chkx64.Checked Then jeLi = 1 Else jeLi = 0
+        Try
+            ' Stored as DWord 1 or 0. If the key does not exist, regKey is Nothing, and the
+            ' exception this throws is swallowed.
+            regKey.SetValue("x64", jeLi, Microsoft.Win32.RegistryValueKind.DWord)
+        Catch ex As Exception
+
+        End Try
+
+        If regKey IsNot Nothing Then
+            regKey.Close()
+        End If
+
+    End Sub
+
+    Private Sub picTeamViewer_Click(sender As Object, e As EventArgs) Handles picTeamViewer.Click
+        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+
+        Dim tvURL As String = "https://get.teamviewer.com/YOUR_MODULE_ID"
+        Dim tvFajl As String = (My.Application.Info.DirectoryPath) & "\TeamViewerQS_15.exe"
+
+        Try
+            ' The remote-support executable is expected next to the launcher. If it cannot be
+            ' started, the user is shown the path that was tried and the download address.
+            System.Diagnostics.Process.Start(tvFajl)
+        Catch ex As Exception
+            WarningMessage("Put nije pronadjen!" & ControlChars.NewLine & tvFajl)
+            OKMessage("Probajte skinuti TeamViewer sa sljedeće lokacije:" & ControlChars.NewLine & tvURL)
+        End Try
+
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+
+    End Sub
+End Class

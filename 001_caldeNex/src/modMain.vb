@@ -1,0 +1,83 @@
+Module modMain
+
+  '1 ZA DA 
+  '0 ZA NE
+  Friend gYesNo As Int16
+  Friend fYesNo As YesNoForm
+
+  Friend gUserName As String = String.Empty
+  Friend gPassword As String = String.Empty
+  Friend gFirma As String = String.Empty
+
+  Friend Const OSNOVNIURI As String = "https://www.vendor.example/ba/"
+  Friend Const INSTALLURI As String = "https://download.vendor.example/lorneTra/"
+  Friend URISLIKICE As String = "https://vendor-mirror.example/downloads/"
+  Friend URISLIKICE_DEFAULT As String = "https://vendor-mirror.example/downloads/"
+  Friend URISLIKICE_NAMECHEAP As String = "https://download.vendor.example/downloads/"
+  Friend Const OSNOVNIURIHTTPS As String = "https://www.vendor.example/ba/"
+
+
+  Friend Const BASEURI As String = "https://www.vendor.example/"
+  Friend Const CHATURI As String = "http://chat.vendor.example" 'server gdje se nalazi chat servis
+
+  Friend Const NEMACHATSERVERA As Integer = -2146233087
+  Friend Const MAXBROJPOKUSAJAREKURZIJE As Short = 7
+
+  Sub Main()
+
+    Dim sMULTIkorisnickaTrenutniStatus As String = "0"
+
+    Try
+      Dim vrijednost As Object = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName).GetValue("Multi")
+      If vrijednost IsNot Nothing Then
+        sMULTIkorisnickaTrenutniStatus = vrijednost.ToString()
+      Else
+        sMULTIkorisnickaTrenutniStatus = "0"
+      End If
+    Catch ex As Exception
+      sMULTIkorisnickaTrenutniStatus = "0"
+    End Try
+
+    If sMULTIkorisnickaTrenutniStatus = "0" Then
+      'MULTIkorisnicka je isključena
+      If F_PrevInstance() Then
+        MsgBox("EKI je već upaljen ili je ostao u memoriji")
+        Application.Exit()
+        End
+      End If
+    End If
+
+    Application.EnableVisualStyles()
+    Application.Run(MainForm)
+
+  End Sub
+
+  Private Function PrevInstance() As Boolean
+    Try
+      If UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName)) > 0 Then
+        PrevInstance = True
+      Else
+        PrevInstance = False
+      End If
+    Catch ex As Exception
+      PrevInstance = False
+      Exit Function
+    End Try
+  End Function
+
+  Private Function F_PrevInstance() As Boolean
+    Try
+    If System.Diagnostics.Process.GetProcessesByName(IO.Path.GetFileNameWithoutExtension(System.Diagnostics.Process.GetCurrentProcess().MainModule.ModuleName.ToString)).Length > 1 Then
+        F_PrevInstance = True
+      Else
+        F_PrevInstance = False
+      End If
+    Catch ex As Exception
+      F_PrevInstance = False
+      Exit Function
+    End Try
+
+  End Function
+
+
+End Module
