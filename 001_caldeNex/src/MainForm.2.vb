@@ -21,7 +21,6 @@ Partial Public Class MainForm
 
     Dim bIdeNgen As Boolean = False
     Dim bIs64bitApp As Boolean = False
-    Private Property settingsProvider As System.Web.ClientServices.Providers.ClientSettingsProvider = CType(My.Settings.Providers("System.Web.ClientServices.Providers.ClientSettingsProvider"), System.Web.ClientServices.Providers.ClientSettingsProvider)
     Dim gSekundi As Integer = 1
     Dim _zaTimerKraj As Boolean = False
 
@@ -120,8 +119,9 @@ Partial Public Class MainForm
                 Dim TrenutnaVerzijaServer As String = "0.0.0.0"
                 Try
                     Dim wc As New WebClient()
-                    Dim fajlStream As Stream = wc.OpenRead("http://download.vendor.example/HOTFIX/hotfix.txt")
+                    Dim fajlStream As Stream = wc.OpenRead(My.Settings.HOTFIXURI & "hotfix.txt")
                     TrenutnaVerzijaServer = New StreamReader(fajlStream).ReadToEnd.Trim
+                    fajlStream.Close()
                 Catch ex As Exception
                 End Try
                 If Not TrenutnaVerzijaLokalno = TrenutnaVerzijaServer Then
@@ -157,7 +157,7 @@ Partial Public Class MainForm
                     End If
                     Try
                         Dim ws As New WebClient()
-                        ws.DownloadFile("http://download.vendor.example/HOTFIX/FixnigaHot.exe", putic)
+                        ws.DownloadFile(My.Settings.HOTFIXURI & "FixnigaHot.exe", putic)
                     Catch ex As Exception
                         MsgBox(ex.ToString())
                         Exit Sub
@@ -199,15 +199,15 @@ Partial Public Class MainForm
         SlusajFajlAzuriranja()
     End Sub
 
-    Private Sub lblZaboraviliLozinku_Click(sender As Object, e As EventArgs)
+    Private Sub lblZaboraviliLozinku_Click(sender As Object, e As EventArgs) Handles lblZaboraviliLozinku.Click
         Process.Start("https://www.vendor.example/ba/Account/RequestPasswordReset")
     End Sub
 
-    Private Sub lblPrijavljeniKorisnik_Click(sender As Object, e As EventArgs)
+    Private Sub lblPrijavljeniKorisnik_Click(sender As Object, e As EventArgs) Handles lblPrijavljeniKorisnik.Click
         PrijavaOdjava()
     End Sub
 
-    Private Sub lblPrijava_Click(sender As Object, e As EventArgs)
+    Private Sub lblPrijava_Click(sender As Object, e As EventArgs) Handles lblPrijava.Click
         PrijavaOdjava()
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class MainForm
         Me.txtPassword.Text = newPass
     End Sub
 
-    Private Sub lblJezik_Click(sender As Object, e As EventArgs)
+    Private Sub lblJezik_Click(sender As Object, e As EventArgs) Handles lblJezik.Click
         Dim regKey As Microsoft.Win32.RegistryKey
         Try
             regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
@@ -238,23 +238,23 @@ Partial Public Class MainForm
         PromjenaJezika()
     End Sub
 
-    Private Sub lblPostavke_Click(sender As Object, e As EventArgs)
+    Private Sub lblPostavke_Click(sender As Object, e As EventArgs) Handles lblPostavke.Click
         Cursor.Current = Cursors.AppStarting
         Application.DoEvents()
         Process.Start("https://www.vendor.example/ba/Account/RequestPasswordReset")
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub txtuserName_GotFocus(sender As Object, e As EventArgs)
+    Private Sub txtuserName_GotFocus(sender As Object, e As EventArgs) Handles txtuserName.GotFocus
         sender.SelectAll()
     End Sub
 
 
-    Private Sub btnOtkazi_Click(sender As Object, e As EventArgs)
+    Private Sub btnOtkazi_Click(sender As Object, e As EventArgs) Handles btnOtkazi.Click
         GCLogirani.Visible = False
     End Sub
 
-    Private Sub btnLogin_Click(sender As Object, e As EventArgs)
+    Private Sub btnLogin_Click(sender As Object, e As EventArgs) Handles btnLogin.Click
         If String.IsNullOrWhiteSpace(gUserName) Then
             'Loguj korisnika
             Cursor.Current = Cursors.WaitCursor
@@ -410,6 +410,12 @@ Partial Public Class MainForm
         OnLineCheckThread.IsBackground = True
         OnLineCheckThread.Start()
 
+        Dim myNewsFeed As New classNewsFeed(Me)
+        Dim NewsFeedThread As New Thread(New ThreadStart(AddressOf myNewsFeed.Sinhroniziraj))
+        NewsFeedThread.Name = "ScrollNewsFeed"
+        NewsFeedThread.IsBackground = True
+        NewsFeedThread.Start()
+
     End Sub
 
 
@@ -519,6 +525,14 @@ Partial Public Class MainForm
             If AppThread.IsAlive Then
                 AppThread.Abort()
             End If
+        End If
+    End Sub
+
+    Public Sub NewsFeed(ByVal sMessage As String, ByVal sKraj As String)
+        If sKraj = "END" Then
+            StatusBarDoleLijevoMaloSamoDuze.Visible = False
+        Else
+            StatusBarDoleLijevoMaloSamoDuze.Text = sMessage
         End If
     End Sub
 

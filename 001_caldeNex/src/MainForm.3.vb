@@ -259,7 +259,7 @@ Partial Public Class MainForm
 
         End If
     End Sub
-    Private Sub btnGO_Click(sender As Object, e As EventArgs)
+    Private Sub btnGO_Click(sender As Object, e As EventArgs) Handles btnGO.Click
         Dim gridView As DevExpress.XtraGrid.Views.BandedGrid.AdvBandedGridView
         gridView = CType(GCAplikacije.DefaultView, DevExpress.XtraGrid.Views.BandedGrid.AdvBandedGridView)
         Dim iRow As Integer = gridView.FocusedRowHandle
@@ -381,7 +381,7 @@ Partial Public Class MainForm
         procLineWin = Process.Start(FApp, parameter)
 
     End Sub
-    Private Sub GCAplikacije_Click(sender As Object, e As EventArgs)
+    Private Sub GCAplikacije_Click(sender As Object, e As EventArgs) Handles GCAplikacije.Click
         TABControl.SelectedTabPageIndex = 0
         Dim gridView As DevExpress.XtraGrid.Views.BandedGrid.AdvBandedGridView
         gridView = CType(GCAplikacije.DefaultView, DevExpress.XtraGrid.Views.BandedGrid.AdvBandedGridView)
@@ -407,6 +407,10 @@ Partial Public Class MainForm
     Private Sub OdjavaKorisnika()
         ' Failures while tearing down the chat panel are ignored, so settings are still saved and
         ' the logout still runs.
+        Try
+            If chatServerStatus Then glClass.server.SignOut(glClass.username)
+        Catch ex As Exception
+        End Try
         Try
 
             btnNoviPrijatelj.Enabled = False
@@ -490,7 +494,7 @@ Partial Public Class MainForm
         End If
 
     End Sub
-    Private WithEvents settingsProvider As ClientSettingsProvider
+    Private WithEvents settingsProvider As ClientSettingsProvider = CType(My.Settings.Providers("System.Web.ClientServices.Providers.ClientSettingsProvider"), ClientSettingsProvider)
     Private Sub MainForm_SettingsSaved(ByVal sender As Object, ByVal e As System.Web.ClientServices.Providers.SettingsSavedEventArgs) Handles settingsProvider.SettingsSaved
         ' The settings service reports the names of settings it could not save. They are listed
         ' one per line.
@@ -500,7 +504,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub PrikaziMenu_Click(sender As Object, e As EventArgs)
+    Private Sub PrikaziMenu_Click(sender As Object, e As EventArgs) Handles PrikaziMenu.Click
         ' The tray icon and the window are never shown together. Showing the form hides the icon.
         NotifyIcon1.Visible = False
         Show()
@@ -508,21 +512,21 @@ Partial Public Class MainForm
         ' size.
         Me.WindowState = FormWindowState.Normal
     End Sub
-    Private Sub PrijavaMenu_Click(sender As Object, e As EventArgs)
+    Private Sub PrijavaMenu_Click(sender As Object, e As EventArgs) Handles PrijavaMenu.Click
         NotifyIcon1.Visible = False
         Show()
         PrijavaOdjava()
     End Sub
 
-    Private Sub JezikMenu_Click(sender As Object, e As EventArgs)
+    Private Sub JezikMenu_Click(sender As Object, e As EventArgs) Handles JezikMenu.Click
         PromjenaJezika()
     End Sub
 
-    Private Sub PostavkeMenu_Click(sender As Object, e As EventArgs)
+    Private Sub PostavkeMenu_Click(sender As Object, e As EventArgs) Handles PostavkeMenu.Click
         Postavke()
     End Sub
 
-    Private Sub IzlazMenu_Click(sender As Object, e As EventArgs)
+    Private Sub IzlazMenu_Click(sender As Object, e As EventArgs) Handles IzlazMenu.Click
         Close()
     End Sub
 

@@ -227,7 +227,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' This restores the form from the tray and hides the tray icon while the window is shown.
     ''' </summary>
-    Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDoubleClick
         NotifyIcon1.Visible = False
         Me.Show()
         Me.WindowState = FormWindowState.Normal
@@ -397,7 +397,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub GCFirmeKorisnik_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GCFirmeKorisnik_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GCFirmeKorisnik.Click
         ' Negative handles are group or special rows that have no company ID.
         If Me.GVFirmeKorisnik.FocusedRowHandle >= 0 Then
             gFirma = GVFirmeKorisnik.GetRowCellValue(GVFirmeKorisnik.FocusedRowHandle, colFirmaID)
@@ -405,14 +405,14 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub GVFirmeKorisnik_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub GVFirmeKorisnik_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GVFirmeKorisnik.KeyDown
         Select Case e.KeyCode
             Case Keys.Enter
                 PokreniEDI_saGrida()
         End Select
     End Sub
 
-    Private Sub GVFirmeKorisnik_RowClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs)
+    Private Sub GVFirmeKorisnik_RowClick(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Grid.RowClickEventArgs) Handles GVFirmeKorisnik.RowClick
         ' Only a left double click starts the program. A single click only selects the row.
         If e.Button = Windows.Forms.MouseButtons.Left And e.Clicks >= 2 Then
             PokreniEDI_saGrida()
@@ -607,6 +607,8 @@ Partial Public Class MainForm
         ' rows.
         PopulateGCFirmeKorisnik(ConnectivityStatus.IsOffline)
         PronadjiFirmuSaKojomJeZadnjeRadjeno()
+        ' Signed in online for the first time: friends and chat start (offline there is no chat server).
+        If Not ConnectivityStatus.IsOffline AndAlso gUserName <> "" AndAlso Not tmrContactUpdate.Enabled Then PrijavaNaChat()
     End Sub
 
     Private Sub PokreniInstall(ByVal zaAplikaciju As String)
@@ -632,7 +634,7 @@ Partial Public Class MainForm
         AppThread.Start()
     End Sub
 
-    Private Sub chkAutoLogon_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkAutoLogon_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAutoLogon.CheckedChanged
         ' Auto sign-in needs the stored login, so Remember Me is forced on and locked. Unchecking
         ' unlocks it but leaves it checked.
         If chkAutoLogon.Checked Then

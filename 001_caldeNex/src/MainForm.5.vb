@@ -447,13 +447,64 @@ Partial Public Class MainForm
     Private Delegate Sub ProvjeraStatusaKontakta()
 
     Friend Sub PorukiceReplyCallback(Poruka As String, KomeOdgovaras As String, pratiTred As String)
-
+        ' The reply typed in a message alert (ReplyKontrola) goes out like one from the history panel.
+        PosaljiPoruku(KomeOdgovaras, Poruka)
     End Sub
 
 #Region "Prijatelji - zahtjevi prijatelji"
 
     Public Sub DonesiListuNovihZahtjeva(ByVal msg As String, ByVal DS As DataSet)
+        ' Arrives on the UI thread from classPrijateljiPoruke. The grid shows while requests wait; a request
+        ' not seen before also pops up an alert whose buttons answer it.
+        Dim tabela As DataTable = Nothing
+        If DS IsNot Nothing AndAlso DS.Tables.Count > 0 AndAlso Not String.IsNullOrEmpty(gUserName) Then tabela = DS.Tables(0)
+        If tabela Is Nothing OrElse tabela.Rows.Count = 0 Then
+            GridNoviZahtjevi.Visible = False
+            GridNoviZahtjevi.DataSource = Nothing
+            Exit Sub
+        End If
+        GridNoviZahtjevi.DataSource = tabela
+        GridNoviZahtjevi.Visible = True
+        For Each red As DataRow In tabela.Rows
+            If Not vidjeniZahtjevi.Contains(CInt(red("REQ_ID"))) Then
+                vidjeniZahtjevi.Add(CInt(red("REQ_ID")))
+                Dim naslov As String = If(lblJezik.Text = "English", "Novi zahtjev za prijatelja", "New friend request")
+                AlertCtrlPoruke.Show(Me, New Alerter.AlertInfo(naslov, CStr(red("REQ_Zahtjev"))) With {.Tag = red})
+            End If
+        Next
+    End Sub
 
+    Private vidjeniZahtjevi As New List(Of Integer)
+
+    Private Sub GVNoviZahtjevi_DoubleClick(sender As Object, e As EventArgs) Handles GVNoviZahtjevi.DoubleClick
+        If GVNoviZahtjevi.FocusedRowHandle < 0 Then Exit Sub
+        Dim forma As New PrihvatiZahtjevForm
+        forma.myZahtjev = CInt(GVNoviZahtjevi.GetFocusedRowCellValue(colREQ_ID))
+        ' The form's myJezik names the language to show, while lblJezik names the other one.
+        forma.myJezik = If(lblJezik.Text = "English", "Bosanski", "English")
+        forma.myUser = gUserName
+        forma.myKontakt = CStr(GVNoviZahtjevi.GetFocusedRowCellValue(colREQ_posiljalacUsername))
+        forma.SetZahtjevCallback = New ZahtjeviDelegat(AddressOf OdgovorNaZahtjev)
+        forma.ShowDialog(Me)
+        forma.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The ZahtjeviDelegat of PrihvatiZahtjevForm and of the alert's buttons: Vrsta 1 accepts, 0 denies.
+    ''' </summary>
+    Private Sub OdgovorNaZahtjev(Vrsta As Byte, Zahtjev As Integer, user As String, Kontakt As String)
+        Dim msvcComm As New caldeNex.Cloud.Management.Common.CloudCommonClient
+        msvcComm.ClientCredentials.UserName.UserName = gUserName
+        msvcComm.ClientCredentials.UserName.Password = gPassword
+        msvcComm.Endpoint.Address = New System.ServiceModel.EndpointAddress(GetManagementURI("CloudCommon"))
+        Try
+            msvcComm.Prijatelji_PrihvatiOdbijZahtjev(Zahtjev, Vrsta, user, Kontakt)
+            msvcComm.Close()
+            If Vrsta = 1 AndAlso chatServerStatus Then glClass.server.AddContact(Zahtjev, user, Kontakt)
+        Catch ex As Exception
+            WarningMessage(ex.Message)
+        End Try
+        tmrContactUpdate_Tick(Nothing, EventArgs.Empty)
     End Sub
 
     Private Sub btnNoviPrijatelj_Click(sender As Object, e As EventArgs) Handles btnNoviPrijatelj.Click
@@ -589,8 +640,228 @@ Partial Public Class MainForm
     Private WithEvents wSVCCommon As Cloud.Management.Common.CloudCommonClient
 
     Private Sub PrikaziStatusChatServera(ByVal Status As Byte)
-
+        ' Status 1: signed in to the chat server; 0: it cannot be reached (the rest of the program goes on).
+        If PictureEditChatSrv.InvokeRequired Then
+            PictureEditChatSrv.Invoke(New ServerStatusDelegat(AddressOf PrikaziStatusChatServera), Status)
+            Exit Sub
+        End If
+        If String.IsNullOrEmpty(glClass.username) Then Exit Sub
+        chatServerStatus = (Status = 1)
+        PictureEditChatSrv.Image = If(chatServerStatus, My.Resources.ChatSrv_OK_32, My.Resources.ChatSrv_NotOK_32)
+        PictureEditChatSrv.Visible = True
+        tmrPorukaPrimljena.Enabled = chatServerStatus
     End Sub
+
+#Region "Chat"
+
+    Private bOsvjezavamPrijatelje As Boolean = False
+    Private bPrimamPoruke As Boolean = False
+
+    ''' <summary>
+    ''' Once signed in online: the friend button, then new requests and the chat server, again on every
+    ''' tmrContactUpdate tick.
+    ''' </summary>
+    Private Sub PrijavaNaChat()
+        btnNoviPrijatelj.Enabled = True
+        btnNoviPrijatelj.Image = My.Resources.Prijatelji_Enable_80
+        glClass.username = gUserName
+        tmrContactUpdate.Enabled = True
+        tmrContactUpdate_Tick(Nothing, EventArgs.Empty)
+    End Sub
+
+    Private Sub tmrContactUpdate_Tick(sender As Object, e As EventArgs) Handles tmrContactUpdate.Tick
+        If bOsvjezavamPrijatelje Then Exit Sub
+        bOsvjezavamPrijatelje = True
+        Dim d As New ProvjeraStatusaKontakta(AddressOf OsvjeziPrijatelje)
+        d.BeginInvoke(Nothing, Nothing)
+    End Sub
+
+    ' Background: new requests, then (connecting first when needed) the contacts and their status.
+    Private Sub OsvjeziPrijatelje()
+        Try
+            Dim zahtjevi As New classPrijateljiPoruke(Me, "NoviZahtjevi")
+            zahtjevi.PogledajImaLiNovihZahtjeva(gUserName)
+            If Not chatServerStatus Then SpojiNaChatServer()
+            If chatServerStatus Then ProvjeriKontakte()
+        Finally
+            bOsvjezavamPrijatelje = False
+        End Try
+    End Sub
+
+    Private Sub SpojiNaChatServer()
+        Dim status As Byte = 0
+        Dim offline As ArrayList = Nothing
+        Try
+            glClass.server = CType(Activator.GetObject(GetType(lorneTra.Cloud.ChatLibrary.IServer), CHATURI & "/ChatServer.soap"), lorneTra.Cloud.ChatLibrary.IServer)
+            If glClass.server.SignIn(glClass.username, True) Then
+                status = 1
+                offline = glClass.server.ReceiveOffline(glClass.username)
+            End If
+        Catch ex As Exception
+            ' An unreachable server (NEMACHATSERVERA on Windows, a WebException under Mono) only shows in the icon.
+            If ex.HResult <> NEMACHATSERVERA AndAlso Not TypeOf ex Is System.Net.WebException Then ErrorLogMyDoc("SpojiNaChatServer", ex.Message)
+        End Try
+        PrikaziStatusChatServera(status)
+        If offline IsNot Nothing Then
+            For Each p As lorneTra.Cloud.ChatLibrary.PrimljenaPoruka In offline
+                ObradiPoruku(p, True)
+            Next
+        End If
+    End Sub
+
+    Private Sub ProvjeriKontakte()
+        Try
+            PrikaziKontakte(glClass.server.GetContacts(glClass.username))
+            Dim kontakti As Object()
+            SyncLock glClass.contactList
+                kontakti = glClass.contactList.ToArray()
+            End SyncLock
+            For Each red As ListaKorisnika In kontakti
+                PostaviStatusKontakta(red, glClass.server.IsLoggedIn(red.Name) AndAlso glClass.server.IsVisible(red.Name))
+            Next
+        Catch ex As Exception
+            PrikaziStatusChatServera(0)
+        End Try
+    End Sub
+
+    Private Sub PrikaziKontakte(ByVal arr As ArrayList)
+        If pnlkontakti.InvokeRequired Then
+            pnlkontakti.Invoke(New UpdateUiContactPanel(AddressOf PrikaziKontakte), arr)
+            Exit Sub
+        End If
+        If String.IsNullOrEmpty(glClass.username) Then Exit Sub
+        For Each k As lorneTra.Cloud.ChatLibrary.clsKontakti In arr
+            If Not pnlkontakti.Controls.ContainsKey(k.KontaktUserName) Then
+                Dim red As New ListaKorisnika(k.KontaktUserName, k.KontaktImePrezime)
+                red.Name = k.KontaktUserName
+                red.Dock = DockStyle.Top
+                red.ContextMenuStrip = cmPrijatelji
+                AddHandler red.DoubleClick, AddressOf Kontakt_DoubleClick
+                pnlkontakti.Controls.Add(red)
+                SyncLock glClass.contactList
+                    glClass.contactList.Add(red)
+                End SyncLock
+            End If
+        Next
+    End Sub
+
+    Private Sub PostaviStatusKontakta(ByVal kontrola As ListaKorisnika, ByVal status As Boolean)
+        If kontrola.InvokeRequired Then
+            kontrola.Invoke(New UpdateStatusaKontakta(AddressOf PostaviStatusKontakta), kontrola, status)
+        ElseIf kontrola.OnLine <> status Then
+            kontrola.OnLine = status
+        End If
+    End Sub
+
+    Private Sub OznaciNovePorukice(ByVal kontrola As ListaKorisnika)
+        If kontrola.InvokeRequired Then
+            kontrola.Invoke(New UpdateZutiStatusUI(AddressOf OznaciNovePorukice), kontrola)
+        Else
+            kontrola.NovePorukice = True
+        End If
+    End Sub
+
+    Private Sub tmrPorukaPrimljena_Tick(sender As Object, e As EventArgs) Handles tmrPorukaPrimljena.Tick
+        If bPrimamPoruke Then Exit Sub
+        bPrimamPoruke = True
+        Dim d As New ProvjeraStatusaKontakta(AddressOf PrimiPoruke)
+        d.BeginInvoke(Nothing, Nothing)
+    End Sub
+
+    Private Sub PrimiPoruke()
+        Try
+            Dim p As lorneTra.Cloud.ChatLibrary.PrimljenaPoruka = glClass.server.Receive(glClass.username)
+            Do While p IsNot Nothing
+                ObradiPoruku(p, False)
+                p = glClass.server.Receive(glClass.username)
+            Loop
+        Catch ex As Exception
+            PrikaziStatusChatServera(0)
+        Finally
+            bPrimamPoruke = False
+        End Try
+    End Sub
+
+    ' Background: a received message goes to the history file, marks its contact and pops up an alert.
+    Private Sub ObradiPoruku(ByVal p As lorneTra.Cloud.ChatLibrary.PrimljenaPoruka, ByVal JeLiOffLine As Boolean)
+        ZabiljeziIstorijuChatPoruka(p.From, p.Message, JeLiOffLine, p.From)
+        Dim kontakti As Object()
+        SyncLock glClass.contactList
+            kontakti = glClass.contactList.ToArray()
+        End SyncLock
+        For Each red As ListaKorisnika In kontakti
+            If red.Name = p.From Then OznaciNovePorukice(red)
+        Next
+        CitanjePoruke(p.From, p.Message, p.From)
+    End Sub
+
+    Private Sub CitanjePoruke(ByVal kontakt As String, ByVal poruka As String, koSaljePoruku As String)
+        If Me.InvokeRequired Then
+            Me.Invoke(New CitanjePorukeDelegat(AddressOf CitanjePoruke), kontakt, poruka, koSaljePoruku)
+            Exit Sub
+        End If
+        porukicaInfo = New Alerter.AlertInfo(koSaljePoruku, poruka) With {.Tag = kontakt}
+        AlertCtrlPoruke.Show(Me, porukicaInfo)
+        If pnlIstorijaPorukica.Visible AndAlso trenutniKontakt = kontakt Then PrikaziIstorijuChata(kontakt)
+    End Sub
+
+    Private Sub AlertCtrlPoruke_ButtonClick(sender As Object, e As Alerter.AlertButtonClickEventArgs) Handles AlertCtrlPoruke.ButtonClick
+        ' A message alert carries its contact, a request alert the request's row.
+        Dim zahtjev As DataRow = TryCast(e.Info.Tag, DataRow)
+        Dim kontakt As String = TryCast(e.Info.Tag, String)
+        If (e.ButtonName = "btnOdobriZahtjev" Or e.ButtonName = "btnOdbijZahtjev") AndAlso zahtjev IsNot Nothing Then
+            OdgovorNaZahtjev(If(e.ButtonName = "btnOdobriZahtjev", 1, 0), CInt(zahtjev("REQ_ID")), gUserName, CStr(zahtjev("posiljalacUsername")))
+            e.AlertForm.Close()
+        ElseIf e.ButtonName = "btnOtvoriPoruku" AndAlso kontakt IsNot Nothing Then
+            OtvoriKontakt(kontakt)
+            e.AlertForm.Close()
+        ElseIf e.ButtonName = "btnOdgovori" AndAlso kontakt IsNot Nothing Then
+            e.AlertForm.Controls.Add(New ReplyKontrola(e.AlertForm, kontakt, e.Info.Text))
+        End If
+    End Sub
+
+    Private Sub OtvoriKontakt(ByVal kontakt As String)
+        Dim redovi As Control() = pnlkontakti.Controls.Find(kontakt, False)
+        If redovi.Length > 0 Then CType(redovi(0), ListaKorisnika).NovePorukice = False
+        TABControl.SelectedTabPage = TPageKolaboracija
+        PrikaziIstorijuChata(kontakt)
+    End Sub
+
+    Private Sub Kontakt_DoubleClick(sender As Object, e As EventArgs)
+        OtvoriKontakt(CType(sender, ListaKorisnika).KontaktUsername)
+    End Sub
+
+    Private Sub cm_NovaPoruka_Click(sender As Object, e As EventArgs) Handles cm_NovaPoruka.Click
+        ' The menu opens over a contact row or one of its labels.
+        Dim c As Control = cmPrijatelji.SourceControl
+        Do While c IsNot Nothing AndAlso Not TypeOf c Is ListaKorisnika
+            c = c.Parent
+        Loop
+        If c IsNot Nothing Then OtvoriKontakt(CType(c, ListaKorisnika).KontaktUsername)
+    End Sub
+
+    Private Sub btnPosaljiPoruku_Click(sender As Object, e As EventArgs) Handles btnPosaljiPoruku.Click
+        If PosaljiPoruku(trenutniKontakt, textPoruke.Text) Then PrikaziIstorijuChata(trenutniKontakt)
+    End Sub
+
+    Private Function PosaljiPoruku(ByVal kome As String, ByVal poruka As String) As Boolean
+        If String.IsNullOrWhiteSpace(poruka) OrElse String.IsNullOrEmpty(kome) Then Return False
+        If Not chatServerStatus Then
+            If lblJezik.Text = "English" Then WarningMessage("Chat server nije dostupan!") Else WarningMessage("Chat server is not available!")
+            Return False
+        End If
+        Try
+            glClass.server.Send(glClass.username, kome, poruka)
+        Catch ex As Exception
+            WarningMessage(ex.Message)
+            Return False
+        End Try
+        ZabiljeziIstorijuChatPoruka(kome, poruka, False, glClass.username)
+        If pnlIstorijaPorukica.Visible AndAlso trenutniKontakt = kome Then PrikaziIstorijuChata(kome)
+        Return True
+    End Function
+
+#End Region
 
     Private Sub PrikaziIstorijuChata(ByVal zaKoga As String)
         Me.trenutniKontakt = zaKoga

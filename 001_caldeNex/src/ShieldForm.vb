@@ -141,7 +141,7 @@ Public Class ShieldForm
         klijentCl.ClientCredentials.UserName.UserName = MyUserName
         klijentCl.ClientCredentials.UserName.Password = myPass
 
-        klijentCl.Endpoint.Address = New EndpointAddress("https://service.example/ba/CloudKorisnici.svc")
+        klijentCl.Endpoint.Address = New EndpointAddress(GetManagementURI("CloudKorisnici"))
 
 
         rez = klijentCl.ResendEmailToVerifyUser(MyUserName)

@@ -21,12 +21,13 @@ Public Class classNewsFeed
     Dim brojPonavljanjaJedneVijesti As Integer = 0
 
     Dim xDataSet As Data.DataSet = New Data.DataSet("NewsFeeds")
-    Dim PutDoXML As String = "https://www.portal.example/ba/XMLs/NewsFeed.xml"
+    Dim PutDoXML As String = My.Settings.PutDoXML
 
     Public Sub New(ByVal clientApp As Form, ByVal IntervalOsvjezavanja As Long)
         ' izmijenjeni zbog mogućeg stanja da klijent promijeni interval osvježavanja
         _clientApp = clientApp
         gSekundi = IntervalOsvjezavanja
+        _callClientNewsFeed = New CallClientNewsFeed(AddressOf CType(clientApp, MainForm).NewsFeed)
     End Sub
 
     Public Sub New(ByVal clientApp As Form)
@@ -162,7 +163,8 @@ Public Class classNewsFeed
     End Sub
 
     ''' <summary>
-    ''' Invoke runs the handler on the UI thread and waits for it. Any failure is ignored.
+    ''' Invoke runs the handler on the UI thread and waits for it; the timer's ticks only post it, so
+    ''' that ticks waiting for a busy UI thread do not use up the thread pool. Any failure is ignored.
     ''' </summary>
     Private Sub CallClient(ByVal ThreadName As String, ByVal Message As String, ByVal Message2 As String)
         Try
@@ -170,7 +172,7 @@ Public Class classNewsFeed
                 Case "ScrollNewsFeed"
                     _clientApp.Invoke(_callClientNewsFeed, Message, Message2)
                 Case Else
-                    _clientApp.Invoke(_callClientNewsFeed, Message, Message2)
+                    _clientApp.BeginInvoke(_callClientNewsFeed, Message, Message2)
             End Select
         Catch ex As Exception
         End Try

@@ -53,7 +53,7 @@ Public Class classSat
         tsS.tmr = New Threading.Timer(AddressOf Me.ProvjeriStatus, tsS, gSekundi, gSekundi2)
         tsS.enabled = True
     End Sub
-    Private Sub ProvjeriStatus()
+    Private Sub ProvjeriStatus(ByVal state As Object)
         Try
             If tsS.enabled = True Then
                 tsS.enabled = False
@@ -100,7 +100,7 @@ Public Class classSat
             End If
         End Try
     End Sub
-    Private Sub PokreniSat()
+    Private Sub PokreniSat(ByVal state As Object)
         Try
             If ts.enabled = True Then
                 ts.enabled = False

@@ -9,16 +9,16 @@ Module modMain
   Friend gPassword As String = String.Empty
   Friend gFirma As String = String.Empty
 
-  Friend Const OSNOVNIURI As String = "https://www.vendor.example/ba/"
+  Friend ReadOnly OSNOVNIURI As String = My.Settings.OSNOVNIURI
   Friend Const INSTALLURI As String = "https://download.vendor.example/lorneTra/"
-  Friend URISLIKICE As String = "https://vendor-mirror.example/downloads/"
-  Friend URISLIKICE_DEFAULT As String = "https://vendor-mirror.example/downloads/"
-  Friend URISLIKICE_NAMECHEAP As String = "https://download.vendor.example/downloads/"
+  Friend URISLIKICE As String = My.Settings.URISLIKICE_DEFAULT
+  Friend URISLIKICE_DEFAULT As String = My.Settings.URISLIKICE_DEFAULT
+  Friend URISLIKICE_NAMECHEAP As String = My.Settings.URISLIKICE_NAMECHEAP
   Friend Const OSNOVNIURIHTTPS As String = "https://www.vendor.example/ba/"
 
 
   Friend Const BASEURI As String = "https://www.vendor.example/"
-  Friend Const CHATURI As String = "http://chat.vendor.example" 'server gdje se nalazi chat servis
+  Friend ReadOnly CHATURI As String = My.Settings.CHATURI 'server gdje se nalazi chat servis
 
   Friend Const NEMACHATSERVERA As Integer = -2146233087
   Friend Const MAXBROJPOKUSAJAREKURZIJE As Short = 7

@@ -33,7 +33,7 @@ Module modPomocneFunkcije
   Friend Function GetManagementURI(ByVal Servis As String) As String
     'vraca startni uri
     Dim KorisnickoIme As String = String.Empty
-    Dim result As String = "https://www.vendor.example/ba/" & Servis & ".svc"
+    Dim result As String = OSNOVNIURI & Servis & ".svc"
     Return result
   End Function
 

@@ -17,6 +17,53 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.vendor.example/ba/")>  _
+        Public ReadOnly Property OSNOVNIURI() As String
+            Get
+                Return CType(Me("OSNOVNIURI"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://vendor-mirror.example/downloads/")>  _
+        Public ReadOnly Property URISLIKICE_DEFAULT() As String
+            Get
+                Return CType(Me("URISLIKICE_DEFAULT"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://download.vendor.example/downloads/")>  _
+        Public ReadOnly Property URISLIKICE_NAMECHEAP() As String
+            Get
+                Return CType(Me("URISLIKICE_NAMECHEAP"),String)
+            End Get
+        End Property
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://download.vendor.example/HOTFIX/")>  _
+        Public ReadOnly Property HOTFIXURI() As String
+            Get
+                Return CType(Me("HOTFIXURI"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://chat.vendor.example")>  _
+        Public ReadOnly Property CHATURI() As String
+            Get
+                Return CType(Me("CHATURI"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.portal.example/ba/XMLs/NewsFeed.xml")>  _
+        Public ReadOnly Property PutDoXML() As String
+            Get
+                Return CType(Me("PutDoXML"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
