@@ -8,7 +8,7 @@ SERVER=stubs/Server/bin/Debug
 mono $SERVER/StandInServer.exe > /tmp/standin-server.log &
 SERVER_PID=$!
 trap 'kill $SERVER_PID 2>/dev/null' EXIT
-until grep -q READY /tmp/standin-server.log; do sleep 0.2; done
+until grep -q READY /tmp/standin-server.log; do kill -0 $SERVER_PID 2>/dev/null || { echo "stand-in server failed: /tmp/standin-server.log"; exit 1; }; sleep 0.2; done
 # The applications' installer: LineWin (older than the mirror's, so it gets updated) and Empanda.
 APPS="$HOME/lorneTraApps"
 [ -f "$APPS/LineWin/LineWin.exe" ] || mono stubs/App/bin/Debug/StandInApp.exe --install 'Software\e-Line\LineWin' 1.0 "$APPS/LineWin" LineWin.exe
@@ -16,5 +16,5 @@ APPS="$HOME/lorneTraApps"
 if [ -n "$DISPLAY" ]; then
   mono 001_caldeNex/src/bin/Debug/caldeNex.exe
 else
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono 001_caldeNex/src/bin/Debug/caldeNex.exe
+  xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & sleep 1; mono 001_caldeNex/src/bin/Debug/caldeNex.exe'
 fi

@@ -129,7 +129,7 @@ Public Class AplikacijeTests
 
     <Test>
     Public Sub X64_IzborSeSpremaIAzuriranjeUzimaX64Paket()
-        forma = Okruzenje.Otvori()
+        OtvoriIListaj()
         Assert.IsTrue(forma.chkx64.Enabled)
         forma.chkx64.Checked = True
         Using k = Registry.CurrentUser.OpenSubKey(gRegistryName)

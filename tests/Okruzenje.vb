@@ -18,6 +18,8 @@ Public Class Okruzenje
 
     <OneTimeSetUp>
     Public Sub Pokreni()
+        ' As Sub Main does before the window opens.
+        WindowsFormsSynchronizationContext.AutoInstall = False
         ' Under the NUnit agent Mono reads application settings from the agent's own .config, so the
         ' program's App.config values are given to My.Settings before the modules read them.
         Dim cfg = XDocument.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
@@ -109,7 +111,11 @@ Public Class Okruzenje
 
     ''' <summary>A user's click on a control that has no PerformClick (labels, pictures, grids).</summary>
     Friend Shared Sub Klikni(ByVal kontrola As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(kontrola, {EventArgs.Empty})
+        Try
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(kontrola, {EventArgs.Empty})
+        Catch ex As Reflection.TargetInvocationException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+        End Try
     End Sub
 
     Private Shared WithEvents zatvarac As New System.Windows.Forms.Timer With {.Interval = 100, .Enabled = True}

@@ -139,7 +139,7 @@ Public Class PrijateljiChatTests
         Dim alert As AlertFormCore = forma.AlertCtrlPoruke.AlertFormList.Last
         Global.caldeNex.My.MyProject.Forms.m_MainForm = forma
         Try
-            Pozovi("AlertCtrlPoruke_ButtonClick", forma.AlertCtrlPoruke, New AlertButtonClickEventArgs(forma.AlertCtrlPoruke.Buttons("btnOdgovori"), alert.Info, alert))
+            Pozovi("AlertCtrlPoruke_ButtonClick", forma.AlertCtrlPoruke, New AlertButtonClickEventArgs(forma.AlertCtrlPoruke.Buttons.Cast(Of AlertButton).First(Function(b) b.Name = "btnOdgovori"), alert.Info, alert))
             Dim odgovor = alert.Controls.OfType(Of ReplyKontrola).Single
             odgovor.MemoEdit1.Text = "Odgovor iz alerta"
             BezNUnitKonteksta(Sub() odgovor.btnReply.PerformClick())
@@ -158,8 +158,10 @@ Public Class PrijateljiChatTests
         Assert.AreEqual("demo", primljena.From)
         Assert.AreEqual("Zdravo drugi", primljena.Message)
         StringAssert.Contains("demo: Zdravo drugi", forma.rtbPoruke.Text)
-        ' Log out signs out of the chat server.
+        ' Log out (the signed-in name opens the panel with "Log Out...") signs out of the chat server.
+        Okruzenje.Klikni(forma.lblPrijavljeniKorisnik)
         BezNUnitKonteksta(Sub() forma.btnLogin.PerformClick())
+        Assert.AreEqual("", gUserName)
         Assert.IsFalse(Chat(Function(s) s.IsLoggedIn("demo")))
     End Sub
 

@@ -519,7 +519,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub JezikMenu_Click(sender As Object, e As EventArgs) Handles JezikMenu.Click
-        PromjenaJezika()
+        lblJezik_Click(sender, e)
     End Sub
 
     Private Sub PostavkeMenu_Click(sender As Object, e As EventArgs) Handles PostavkeMenu.Click

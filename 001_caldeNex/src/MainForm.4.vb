@@ -247,6 +247,7 @@ Partial Public Class MainForm
             Dim strError As String = String.Empty
             Try
                 Dim DS As DataSet = proxyKORISNICI.ShowUserCompanies(gUserName)
+                proxyKORISNICI.Close()
                 ' Only the first table is bound. The cache below adds a second table to this same
                 ' DataSet.
                 GCFirmeKorisnik.DataSource = DS.Tables(0)

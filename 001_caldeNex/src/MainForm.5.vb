@@ -641,8 +641,9 @@ Partial Public Class MainForm
 
     Private Sub PrikaziStatusChatServera(ByVal Status As Byte)
         ' Status 1: signed in to the chat server; 0: it cannot be reached (the rest of the program goes on).
-        If PictureEditChatSrv.InvokeRequired Then
-            PictureEditChatSrv.Invoke(New ServerStatusDelegat(AddressOf PrikaziStatusChatServera), Status)
+        ' Marshalled through the form: controls on a tab page not shown yet have no handle of their own.
+        If Me.InvokeRequired Then
+            Me.Invoke(New ServerStatusDelegat(AddressOf PrikaziStatusChatServera), Status)
             Exit Sub
         End If
         If String.IsNullOrEmpty(glClass.username) Then Exit Sub
@@ -655,6 +656,7 @@ Partial Public Class MainForm
 #Region "Chat"
 
     Private bOsvjezavamPrijatelje As Boolean = False
+    Private bOsvjeziPonovo As Boolean = False
     Private bPrimamPoruke As Boolean = False
 
     ''' <summary>
@@ -670,6 +672,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub tmrContactUpdate_Tick(sender As Object, e As EventArgs) Handles tmrContactUpdate.Tick
+        ' A refresh asked for while one runs (e.g. right after answering a request) makes that one go round again.
+        bOsvjeziPonovo = True
         If bOsvjezavamPrijatelje Then Exit Sub
         bOsvjezavamPrijatelje = True
         Dim d As New ProvjeraStatusaKontakta(AddressOf OsvjeziPrijatelje)
@@ -679,10 +683,13 @@ Partial Public Class MainForm
     ' Background: new requests, then (connecting first when needed) the contacts and their status.
     Private Sub OsvjeziPrijatelje()
         Try
-            Dim zahtjevi As New classPrijateljiPoruke(Me, "NoviZahtjevi")
-            zahtjevi.PogledajImaLiNovihZahtjeva(gUserName)
-            If Not chatServerStatus Then SpojiNaChatServer()
-            If chatServerStatus Then ProvjeriKontakte()
+            Do While bOsvjeziPonovo
+                bOsvjeziPonovo = False
+                Dim zahtjevi As New classPrijateljiPoruke(Me, "NoviZahtjevi")
+                zahtjevi.PogledajImaLiNovihZahtjeva(gUserName)
+                If Not chatServerStatus Then SpojiNaChatServer()
+                If chatServerStatus Then ProvjeriKontakte()
+            Loop
         Finally
             bOsvjezavamPrijatelje = False
         End Try
@@ -725,8 +732,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub PrikaziKontakte(ByVal arr As ArrayList)
-        If pnlkontakti.InvokeRequired Then
-            pnlkontakti.Invoke(New UpdateUiContactPanel(AddressOf PrikaziKontakte), arr)
+        If Me.InvokeRequired Then
+            Me.Invoke(New UpdateUiContactPanel(AddressOf PrikaziKontakte), arr)
             Exit Sub
         End If
         If String.IsNullOrEmpty(glClass.username) Then Exit Sub
@@ -746,16 +753,16 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub PostaviStatusKontakta(ByVal kontrola As ListaKorisnika, ByVal status As Boolean)
-        If kontrola.InvokeRequired Then
-            kontrola.Invoke(New UpdateStatusaKontakta(AddressOf PostaviStatusKontakta), kontrola, status)
+        If Me.InvokeRequired Then
+            Me.Invoke(New UpdateStatusaKontakta(AddressOf PostaviStatusKontakta), kontrola, status)
         ElseIf kontrola.OnLine <> status Then
             kontrola.OnLine = status
         End If
     End Sub
 
     Private Sub OznaciNovePorukice(ByVal kontrola As ListaKorisnika)
-        If kontrola.InvokeRequired Then
-            kontrola.Invoke(New UpdateZutiStatusUI(AddressOf OznaciNovePorukice), kontrola)
+        If Me.InvokeRequired Then
+            Me.Invoke(New UpdateZutiStatusUI(AddressOf OznaciNovePorukice), kontrola)
         Else
             kontrola.NovePorukice = True
         End If

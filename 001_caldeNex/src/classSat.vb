@@ -79,6 +79,7 @@ Public Class classSat
 
                 Try
                     Verzija = cc.CloudStatus
+                    cc.Close()
                     CallClient(Threading.Thread.CurrentThread.Name, Verzija, (IntervalPrijatelja).ToString)
                     If IntervalPrijatelja >= 30 Then IntervalPrijatelja = 0
                 Catch ex As Exception

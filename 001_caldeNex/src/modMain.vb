@@ -47,6 +47,9 @@ Module modMain
       End If
     End If
 
+    ' Under Mono, a synchronous WCF call made on the UI thread can wait for a continuation posted
+    ' back to that same thread; without the WinForms context it completes on the thread pool.
+    WindowsFormsSynchronizationContext.AutoInstall = False
     Application.EnableVisualStyles()
     Application.Run(MainForm)
 
