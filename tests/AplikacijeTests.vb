@@ -7,35 +7,8 @@ Imports Microsoft.Win32
 ''' </summary>
 <TestFixture>
 Public Class AplikacijeTests
+    Inherits ProzorTest
     Private Const LINEWIN As String = "Software\e-Line\LineWin"
-    Private forma As MainForm
-    Private folder As String
-
-    <SetUp>
-    Public Sub Priprema()
-        gUserName = String.Empty : gPassword = String.Empty : gFirma = String.Empty
-        ConnectivityStatus.IsOffline = False
-        Okruzenje.Dijalozi.Clear()
-        Okruzenje.OdgovorDa = True
-        folder = Path.Combine(Path.GetTempPath(), "apps_" & Guid.NewGuid.ToString("N"))
-        For Each kljuc In {LINEWIN, "Software\e-Line\Empanda", "Software\e-Line\FMSSys"}
-            Okruzenje.Deinstaliraj(kljuc)
-        Next
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryName)
-            k.SetValue("Language", "English")
-            k.SetValue("AutoLogon", False)
-            k.SetValue("x64", 0)
-        End Using
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryNameEDI)
-            k.SetValue("DatabaseName", "LWIN_102")
-        End Using
-    End Sub
-
-    <TearDown>
-    Public Sub Kraj()
-        If forma IsNot Nothing Then forma.Dispose()
-        forma = Nothing
-    End Sub
 
     Private Sub OtvoriIListaj()
         forma = Okruzenje.Otvori()

@@ -138,3 +138,40 @@ Public Class Okruzenje
         Next
     End Sub
 End Class
+
+''' <summary>
+''' A test of the main window: each starts signed out, on line, in English, with no application
+''' installed and with company 102 as the last one used; its window is closed after it.
+''' </summary>
+Public MustInherit Class ProzorTest
+    Protected forma As MainForm
+    Protected folder As String
+
+    <SetUp>
+    Public Sub PripremaProzora()
+        gUserName = String.Empty : gPassword = String.Empty : gFirma = String.Empty
+        System.Web.ClientServices.ConnectivityStatus.IsOffline = False
+        Okruzenje.Dijalozi.Clear()
+        Okruzenje.NaFormu = Nothing
+        Okruzenje.OdgovorDa = True
+        folder = Path.Combine(Path.GetTempPath(), "apps_" & Guid.NewGuid.ToString("N"))
+        For Each kljuc In {"Software\e-Line\LineWin", "Software\e-Line\Empanda", "Software\e-Line\FMSSys"}
+            Okruzenje.Deinstaliraj(kljuc)
+        Next
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
+            k.SetValue("Language", "English")
+            k.SetValue("AutoLogon", False)
+            k.SetValue("x64", 0)
+        End Using
+        Using k = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryNameEDI)
+            k.SetValue("DatabaseName", "LWIN_102")
+        End Using
+    End Sub
+
+    <TearDown>
+    Public Sub ZatvoriProzor()
+        If forma IsNot Nothing Then forma.Dispose()
+        forma = Nothing
+        Okruzenje.NaFormu = Nothing
+    End Sub
+End Class

@@ -6,24 +6,14 @@ Imports Microsoft.Win32
 ''' </summary>
 <TestFixture>
 Public Class OstaloTests
-    Private forma As MainForm
+    Inherits ProzorTest
 
     <SetUp>
     Public Sub Priprema()
-        gUserName = String.Empty
-        ConnectivityStatus.IsOffline = False
-        Okruzenje.Dijalozi.Clear()
         Using k = Registry.CurrentUser.CreateSubKey(gRegistryName)
             k.SetValue("Language", "Bosanski")
-            k.SetValue("AutoLogon", False)
             k.DeleteValue("MainWidth", False)
         End Using
-    End Sub
-
-    <TearDown>
-    Public Sub Kraj()
-        If forma IsNot Nothing Then forma.Dispose()
-        forma = Nothing
     End Sub
 
     Private Function Jezik() As String

@@ -11,40 +11,7 @@ Imports Microsoft.Win32
 ''' </summary>
 <TestFixture>
 Public Class PokretanjeTests
-    Private forma As MainForm
-    Private folder As String
-
-    <SetUp>
-    Public Sub Priprema()
-        folder = Path.Combine(Path.GetTempPath(), "apps_" & Guid.NewGuid.ToString("N"))
-        For Each kljuc In {"Software\e-Line\LineWin", "Software\e-Line\Empanda", "Software\e-Line\FMSSys"}
-            Okruzenje.Deinstaliraj(kljuc)
-        Next
-        ConnectivityStatus.IsOffline = False
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryName)
-            k.SetValue("Language", "English")
-        End Using
-    End Sub
-
-    <TearDown>
-    Public Sub Kraj()
-        If forma IsNot Nothing Then forma.Dispose()
-        forma = Nothing
-    End Sub
-
-    Private Sub Instaliraj(ByVal kljuc As String, ByVal verzija As String)
-        Using k = Registry.CurrentUser.CreateSubKey(kljuc)
-            k.SetValue("Ver", verzija)
-            k.SetValue("ApplicationPath", folder)
-        End Using
-        Directory.CreateDirectory(folder)
-    End Sub
-
-    Private Function Otvori() As MainForm
-        forma = New MainForm()
-        forma.Show()
-        Return forma
-    End Function
+    Inherits ProzorTest
 
     Private Function Status(ByVal program As String) As String
         Dim red As Integer = forma.AdvBand.LocateByValue(0, forma.colAplikacija, program)
@@ -58,7 +25,7 @@ Public Class PokretanjeTests
             k.SetValue("MainHeight", 700)
             k.SetValue("Language", "English")
         End Using
-        Otvori()
+        forma = Okruzenje.Otvori()
         Assert.AreEqual(New Drawing.Size(900, 700), forma.Size)
         Assert.AreEqual("Log In...", forma.btnLogin.Text)
         Assert.AreEqual("Bosanski", forma.lblJezik.Text)
@@ -75,7 +42,7 @@ Public Class PokretanjeTests
             wc.DownloadString("http://127.0.0.1:8732/_state/notice?text=Odrzavanje%20u%2022h")
         End Using
         Try
-            Otvori()
+            forma = Okruzenje.Otvori()
             Assert.IsTrue(Okruzenje.Cekaj(Function() forma.ToolStripStatusLabel1.Text = "lorneTra Cloud Server-OnLine"))
             StringAssert.IsMatch("OnLine: \d+$", forma.lblUkupnoOnline.Text)
             Assert.AreEqual("Odrzavanje u 22h", forma.lblMaintenance.Text)
@@ -89,7 +56,7 @@ Public Class PokretanjeTests
 
     <Test>
     Public Sub CloudStatus_BezServeraPrelaziUOffLineIPeriodicnaProvjeraVracaOnLine()
-        Otvori()
+        forma = Okruzenje.Otvori()
         Assert.IsTrue(Okruzenje.Cekaj(Function() forma.ToolStripStatusLabel1.Text.EndsWith("OnLine")))
         Okruzenje.ZaustaviServer()
         Try
@@ -111,10 +78,10 @@ Public Class PokretanjeTests
 
     <Test>
     Public Sub PopisAplikacija_PokazujeInstaliraneVerzijeIInstallIPamtiPopis()
-        Instaliraj("Software\e-Line\LineWin", "1.2")
+        Okruzenje.Instaliraj("Software\e-Line\LineWin", "1.2", folder, "LineWin.exe")
         Dim cache As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "KlijentAplikacije.xml")
         File.Delete(cache)
-        Otvori()
+        forma = Okruzenje.Otvori()
         Assert.IsTrue(Okruzenje.Cekaj(Function() forma.AdvBand.RowCount = 3))
         Assert.AreEqual("OK (1.2)", Status("Line.WIN"))
         Assert.AreEqual("INSTALL", Status("FMS.Sys"))
@@ -124,7 +91,7 @@ Public Class PokretanjeTests
 
     <Test>
     Public Sub PopisAplikacija_NedostupanMirrorPokazujeGresku()
-        Otvori()
+        forma = Okruzenje.Otvori()
         Assert.IsTrue(Okruzenje.Cekaj(Function() forma.AdvBand.RowCount = 3))
         Dim stari = {URISLIKICE, URISLIKICE_DEFAULT, URISLIKICE_NAMECHEAP}
         URISLIKICE = "http://127.0.0.1:9/" : URISLIKICE_DEFAULT = URISLIKICE : URISLIKICE_NAMECHEAP = "http://127.0.0.1:7/"
@@ -141,8 +108,8 @@ Public Class PokretanjeTests
 
     <Test>
     Public Sub PowerUpdate_PodizeStaruVerzijuNaVerzijuSaMirrora()
-        Instaliraj("Software\e-Line\LineWin", "1.0")
-        Otvori()
+        Okruzenje.Instaliraj("Software\e-Line\LineWin", "1.0", folder, "LineWin.exe")
+        forma = Okruzenje.Otvori()
         Assert.IsTrue(Okruzenje.Cekaj(Function() CStr(Registry.CurrentUser.OpenSubKey("Software\e-Line\LineWin").GetValue("Ver")) = "1.2", 30))
         Assert.IsTrue(File.Exists(Path.Combine(folder, "verzija.txt")))
         Assert.IsTrue(Okruzenje.Cekaj(Function() Status("Line.WIN") = "OK (1.2)", 30))

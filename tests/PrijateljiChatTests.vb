@@ -1,9 +1,7 @@
 Imports System.Reflection
 Imports System.Runtime.Remoting.Messaging
-Imports System.Web.ClientServices
 Imports DevExpress.XtraBars.Alerter
 Imports lorneTra.Cloud.ChatLibrary
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' Jobs 14-16 and 24: friend requests, new requests and answers, chat, through MainForm and the chat
@@ -11,32 +9,12 @@ Imports Microsoft.Win32
 ''' </summary>
 <TestFixture>
 Public Class PrijateljiChatTests
-    Private forma As MainForm
+    Inherits ProzorTest
     Private Shared ReadOnly server As IServer = CType(Activator.GetObject(GetType(IServer), CHATURI & "/ChatServer.soap"), IServer)
 
     <SetUp>
     Public Sub Priprema()
-        ' Under Mono a WCF call made on a thread with WindowsFormsSynchronizationContext now and then waits
-        ' for its whole timeout (seen here); the program's forms work without that context.
-        WindowsFormsSynchronizationContext.AutoInstall = False
-        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
-        gUserName = String.Empty : gPassword = String.Empty
         glClass.username = "" : glClass.contactList.Clear()
-        ConnectivityStatus.IsOffline = False
-        Okruzenje.Dijalozi.Clear()
-        Okruzenje.NaFormu = Nothing
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryName)
-            k.SetValue("Language", "English")
-            k.SetValue("AutoLogon", False)
-        End Using
-    End Sub
-
-    <TearDown>
-    Public Sub Kraj()
-        If forma IsNot Nothing Then forma.Dispose()
-        forma = Nothing
-        Okruzenje.NaFormu = Nothing
-        WindowsFormsSynchronizationContext.AutoInstall = True
     End Sub
 
     ''' <summary>

@@ -8,29 +8,7 @@ Imports Microsoft.Win32
 ''' </summary>
 <TestFixture>
 Public Class PrijavaTests
-    Private forma As MainForm
-
-    <SetUp>
-    Public Sub Priprema()
-        gUserName = String.Empty : gPassword = String.Empty : gFirma = String.Empty
-        ConnectivityStatus.IsOffline = False
-        Okruzenje.Dijalozi.Clear()
-        Okruzenje.NaFormu = Nothing
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryName)
-            k.SetValue("Language", "English")
-            k.SetValue("AutoLogon", False)
-        End Using
-        Using k = Registry.CurrentUser.CreateSubKey(gRegistryNameEDI)
-            k.SetValue("DatabaseName", "LWIN_102")
-        End Using
-    End Sub
-
-    <TearDown>
-    Public Sub Kraj()
-        If forma IsNot Nothing Then forma.Dispose()
-        forma = Nothing
-        Okruzenje.NaFormu = Nothing
-    End Sub
+    Inherits ProzorTest
 
     Private Sub Otvori()
         forma = Okruzenje.Otvori()
