@@ -98,7 +98,7 @@ Public Class PrijavaTests
         End Using
         Otvori()
         Assert.IsTrue(Okruzenje.Cekaj(Function() gUserName = "demo"))
-        Assert.AreEqual(2, forma.GVFirmeKorisnik.RowCount)
+        Assert.IsTrue(Okruzenje.Cekaj(Function() forma.GVFirmeKorisnik.RowCount = 2), String.Join(" | ", Okruzenje.Dijalozi))
     End Sub
 
     <Test>
