@@ -16,5 +16,5 @@ APPS="$HOME/lorneTraApps"
 if [ -n "$DISPLAY" ]; then
   mono 001_caldeNex/src/bin/Debug/caldeNex.exe
 else
-  xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & sleep 1; mono 001_caldeNex/src/bin/Debug/caldeNex.exe'
+  xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & trayer --edge bottom --align right --height 28 & sleep 1; mono 001_caldeNex/src/bin/Debug/caldeNex.exe'
 fi

@@ -38,14 +38,9 @@ Public Class OstaloTests
         Assert.AreEqual("Prijava", forma.lblPrijava.Text)
     End Sub
 
-    ''' <summary>
-    ''' Windows shrinks the client area of a minimised window; Mono does not, so the test reports
-    ''' that change itself once the window manager has minimised the window.
-    ''' </summary>
     Private Sub Minimiziraj()
         forma.WindowState = FormWindowState.Minimized
-        Okruzenje.Cekaj(Function() forma.WindowState = FormWindowState.Minimized, 3)
-        GetType(Control).GetMethod("OnClientSizeChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(forma, {EventArgs.Empty})
+        Assert.IsTrue(Okruzenje.Cekaj(Function() Not forma.Visible, 3))
     End Sub
 
     <Test>
@@ -62,8 +57,11 @@ Public Class OstaloTests
         Minimiziraj()
         GetType(NotifyIcon).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(forma.NotifyIcon1, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
         Assert.IsTrue(forma.Visible)
+        Assert.IsTrue(Okruzenje.Cekaj(Function() forma.WindowState = FormWindowState.Normal, 3))
 
+        Minimiziraj()
         forma.PrijavaMenu.PerformClick()
+        Assert.IsTrue(forma.Visible)
         Assert.IsTrue(forma.GCLogirani.Visible)
         forma.PostavkeMenu.PerformClick()
         Assert.IsTrue(Application.OpenForms.OfType(Of BrowserForm).Any())

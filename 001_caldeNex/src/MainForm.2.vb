@@ -73,8 +73,10 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub MainForm_ClientSizeChanged(sender As Object, e As EventArgs) Handles MyBase.ClientSizeChanged
-        If Me.WindowState = FormWindowState.Minimized Then
+    ' Mono raises Resize, not ClientSizeChanged, when the window is minimised, and shows a hidden window minimised
+    ' again before it is restored: the tray icon, still visible then, keeps that from hiding it once more.
+    Private Sub MainForm_ClientSizeChanged(sender As Object, e As EventArgs) Handles MyBase.ClientSizeChanged, MyBase.Resize
+        If Me.WindowState = FormWindowState.Minimized AndAlso Not NotifyIcon1.Visible Then
             Me.Hide()
             NotifyIcon1.Visible = True
         End If

@@ -506,15 +506,16 @@ Partial Public Class MainForm
 
     Private Sub PrikaziMenu_Click(sender As Object, e As EventArgs) Handles PrikaziMenu.Click
         ' The tray icon and the window are never shown together. Showing the form hides the icon.
-        NotifyIcon1.Visible = False
         Show()
         ' The form may have been minimized before going to the tray, so it is restored to normal
         ' size.
         Me.WindowState = FormWindowState.Normal
+        NotifyIcon1.Visible = False
     End Sub
     Private Sub PrijavaMenu_Click(sender As Object, e As EventArgs) Handles PrijavaMenu.Click
-        NotifyIcon1.Visible = False
         Show()
+        Me.WindowState = FormWindowState.Normal
+        NotifyIcon1.Visible = False
         PrijavaOdjava()
     End Sub
 

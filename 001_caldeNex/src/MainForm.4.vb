@@ -228,9 +228,9 @@ Partial Public Class MainForm
     ''' This restores the form from the tray and hides the tray icon while the window is shown.
     ''' </summary>
     Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseDoubleClick
-        NotifyIcon1.Visible = False
         Me.Show()
         Me.WindowState = FormWindowState.Normal
+        NotifyIcon1.Visible = False
     End Sub
 
     '1.Vraća firme kojima Korisnik ima pravo gledati podatke
