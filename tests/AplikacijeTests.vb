@@ -50,6 +50,10 @@ Public Class AplikacijeTests
         Dim polja As String() = DecryptString(parametar.Substring(11), parametar.Substring(3, 8)).Split("|"c)
         Assert.AreEqual({"demo", "demo123", "LORNETRA102"}, polja.Take(3).ToArray())
         Assert.AreEqual("http://127.0.0.1:8732/firma/102/", polja(4))
+        ' The program gone from its registered folder: a warning with the path, nothing thrown.
+        File.Delete(Path.Combine(folder, "LineWin.exe"))
+        forma.btnGO.PerformClick()
+        Assert.That(Okruzenje.Dijalozi, Has.Some.StartsWith("Put nije pronadjen!"))
     End Sub
 
     <Test>
@@ -102,6 +106,7 @@ Public Class AplikacijeTests
 
     <Test>
     Public Sub X64_IzborSeSpremaIAzuriranjeUzimaX64Paket()
+        Okruzenje.Instaliraj(LINEWIN, "1.2", folder, "LineWin.exe")
         OtvoriIListaj()
         Assert.IsTrue(forma.chkx64.Enabled)
         forma.chkx64.Checked = True

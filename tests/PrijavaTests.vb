@@ -87,6 +87,17 @@ Public Class PrijavaTests
         sf.Close()
         Assert.AreEqual("New activation code is sent to your email address. Please wait few minutes to receive new email.", Okruzenje.Dijalozi(0))
         Assert.AreEqual("Please wait at least 2 minutes before you request new activation code!", Okruzenje.Dijalozi.Last())
+        ' With the server gone the request cannot be sent: a warning, nothing thrown.
+        Okruzenje.ZaustaviServer()
+        Try
+            Dim bezServera As New ShieldForm With {.MyUserName = "novi", .myPass = "novi123", .tipPoziva = 2}
+            bezServera.Show()
+            Okruzenje.Klikni(bezServera.lblPonoviEmail)
+            bezServera.Close()
+            Assert.AreEqual("Cloud Server is currently unable to send new activation code. Please try again in few minutes.", Okruzenje.Dijalozi.Last())
+        Finally
+            Okruzenje.PokreniServer()
+        End Try
     End Sub
 
     <Test>
@@ -132,6 +143,38 @@ Public Class PrijavaTests
             Assert.AreEqual("demo", gUserName)
             StringAssert.EndsWith("OffLine Work", forma.lblPrijavljeniKorisnik.Text)
             Assert.AreEqual(2, forma.GVFirmeKorisnik.RowCount)
+        Finally
+            Okruzenje.PokreniServer()
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub OffLine_ServerNestajeOdjavaBrisePodatkeAPrijavaDajeSamoVlastiteFirme()
+        Otvori()
+        ' Both users' company lists are cached by an online sign-in; demo stays signed in.
+        Prijavi("drugi", "drugi123")
+        Okruzenje.Klikni(forma.lblPrijavljeniKorisnik)
+        forma.btnLogin.PerformClick()
+        Prijavi("demo", "demo123")
+        Okruzenje.ZaustaviServer()
+        Try
+            ' Logging out while the service cannot be reached logs off locally, and the credentials go.
+            Okruzenje.Klikni(forma.lblPrijavljeniKorisnik)
+            forma.btnLogin.PerformClick()
+            Assert.That(Okruzenje.Dijalozi, Has.Some.StartsWith("Unable to access the authentication service."))
+            Assert.AreEqual("", gUserName)
+            Assert.AreEqual("", gPassword)
+            ' Signing in while it cannot be reached works offline, with demo's cached companies.
+            Prijavi("demo", "demo123")
+            StringAssert.EndsWith("OffLine Work", forma.lblPrijavljeniKorisnik.Text)
+            Assert.AreEqual(2, forma.GVFirmeKorisnik.RowCount)
+            ' Without demo's cached list none is shown, not another user's.
+            Okruzenje.Klikni(forma.lblPrijavljeniKorisnik)
+            forma.btnLogin.PerformClick()
+            File.Delete(gMyDocFolder & "U_demo.usr")
+            Prijavi("demo", "demo123")
+            Assert.AreEqual("demo", gUserName)
+            Assert.AreEqual(0, forma.GVFirmeKorisnik.RowCount)
         Finally
             Okruzenje.PokreniServer()
         End Try

@@ -124,6 +124,7 @@ Partial Public Class MainForm
                     Dim fajlStream As Stream = wc.OpenRead(My.Settings.HOTFIXURI & "hotfix.txt")
                     TrenutnaVerzijaServer = New StreamReader(fajlStream).ReadToEnd.Trim
                     fajlStream.Close()
+                    wc.Dispose()
                 Catch ex As Exception
                 End Try
                 If Not TrenutnaVerzijaLokalno = TrenutnaVerzijaServer Then
@@ -230,6 +231,7 @@ Partial Public Class MainForm
         Dim regKey As Microsoft.Win32.RegistryKey
         Try
             regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
+            regKey.Close()
         Catch
         End Try
         regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, True)
@@ -300,6 +302,7 @@ Partial Public Class MainForm
             bOK = ws.ProvjeraAuthCode(UserName, ActCode, zapamtiLokaciju, sGreska)
             ws.Close()
         Catch ex As Exception
+            ws.Abort()
             bOK = False
             sGreska = "Neispravan autorizacijski kod za trenutnu lokaciju. (" & ex.Message & ")"
         End Try
@@ -323,6 +326,7 @@ Partial Public Class MainForm
             Dim regKey As Microsoft.Win32.RegistryKey
             Try
                 regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
+                regKey.Close()
             Catch
             End Try
             'Snimi korisnicke postavke u registry
@@ -371,7 +375,7 @@ Partial Public Class MainForm
         If Not aKey Is Nothing Then
             aKey.Close()
         End If
-        If Not (gUserName = "N/A" And gPassword = "N/A") Then
+        If gUserName <> "N/A" AndAlso gPassword <> "N/A" Then
             AutorizacijaKorisnika(gUserName, gPassword, True, 1)
         End If
     End Sub

@@ -316,6 +316,7 @@ Partial Public Class MainForm
             Catch ex As Exception
 
             End Try
+            If rmkKey IsNot Nothing Then rmkKey.Close()
             If Not String.IsNullOrEmpty(FApp) Then
                 ' A 64-bit path is rebuilt by cutting out the "(x86)" part and the space before
                 ' it. For example, "C:\Program Files (x86)\App\" becomes "C:\Program Files" &
@@ -378,7 +379,13 @@ Partial Public Class MainForm
         ' Lets the wait cursor paint before Process.Start runs on the UI thread.
         Application.DoEvents()
 
-        procLineWin = Process.Start(FApp, parameter)
+        Try
+            procLineWin = Process.Start(FApp, parameter)
+        Catch ex As Exception
+            ' A registry path whose program is missing or moved: the user is shown the path tried.
+            Cursor.Current = Cursors.Default
+            WarningMessage("Put nije pronadjen!" & ControlChars.NewLine & FApp)
+        End Try
 
     End Sub
     Private Sub GCAplikacije_Click(sender As Object, e As EventArgs) Handles GCAplikacije.Click
@@ -435,11 +442,7 @@ Partial Public Class MainForm
                                 CType(Membership.Provider, ClientFormsAuthenticationMembershipProvider)
         ' Log off the current user.
         Try
-            ' The stored credentials are cleared only after a successful online logout.
             provider.Logout()
-            gUserName = String.Empty
-            gPassword = String.Empty
-            gFirma = String.Empty
         Catch ex As WebException
             MessageBox.Show("Unable to access the authentication service." & Environment.NewLine _
                                 & "Logging off locally only.", "Warning", MessageBoxButtons.OK, _
@@ -450,6 +453,10 @@ Partial Public Class MainForm
             ' Restore normal mode of operation.
             System.Web.ClientServices.ConnectivityStatus.IsOffline = False
         End Try
+        ' The stored credentials are cleared after the online or the local logout.
+        gUserName = String.Empty
+        gPassword = String.Empty
+        gFirma = String.Empty
 
     End Sub
     Private Sub DisplayUserRoles()

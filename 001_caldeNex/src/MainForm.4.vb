@@ -255,9 +255,11 @@ Partial Public Class MainForm
             Catch ex As WebException
                 ' On failure no company is selected, and the grid keeps whatever source it had
                 ' before.
+                proxyKORISNICI.Abort()
                 gFirma = String.Empty
                 ErrorMessage("Web.::." & ex.Message)
             Catch ex As Exception
+                proxyKORISNICI.Abort()
                 gFirma = String.Empty
                 ErrorMessage("Ex.::." & ex.Message)
             End Try
@@ -327,8 +329,9 @@ Partial Public Class MainForm
         Dim fi As IO.FileInfo
         Dim sVrijednost As String = String.Empty
         Dim sKljuc As String
+        Dim tabela As DataTable = Nothing
         ' Every cached user file is tried. The loop stops at the first one whose stored login and
-        ' decrypted password equal the arguments.
+        ' decrypted password equal the arguments; with none, no list is returned.
         For Each fi In UserDir.GetFiles("U_*.usr")
             sVrijednost = System.IO.File.ReadAllText(fi.FullName)
             ' The first 8 characters are the key that SnimiUserXml put in front of the encrypted
@@ -341,11 +344,12 @@ Partial Public Class MainForm
             ds = New DataSet()
             ds.ReadXml(stream, XmlReadMode.ReadSchema)
             If prosljedjeniUsername = ds.Tables("User").Rows(0)("US_LOGIN") And prosljedjeniPass = DecryptString(ds.Tables("User").Rows(0)("US_PASSWORD")) Then
+                ' Table 0 is the company table, because the user table was added after it.
+                tabela = ds.Tables(0)
                 Exit For
             End If
         Next
-        ' Table 0 is the company table, because the user table was added after it.
-        Return ds.Tables(0)
+        Return tabela
     End Function
 
     Private Function ProcistiString(ByVal ulaz As String) As String
@@ -370,6 +374,7 @@ Partial Public Class MainForm
         Catch err As Exception
             bazniNaziv = String.Empty
         End Try
+        If Registry IsNot Nothing Then Registry.Close()
 
         If GVFirmeKorisnik.RowCount > 0 Then
             If String.IsNullOrWhiteSpace(bazniNaziv) Then
@@ -473,8 +478,13 @@ Partial Public Class MainForm
                     myProxy.ClientCredentials.UserName.UserName = ovajUser
                     myProxy.ClientCredentials.UserName.Password = ovajPass
                     myProxy.Endpoint.Address = New EndpointAddress(GetManagementURI("CloudKorisnici"))
-                    lAuth = myProxy.ValidacijaLokacije(ovajUser, sPorukaAuth)
-                    myProxy.Close()
+                    Try
+                        lAuth = myProxy.ValidacijaLokacije(ovajUser, sPorukaAuth)
+                        myProxy.Close()
+                    Catch
+                        myProxy.Abort()
+                        Throw
+                    End Try
                 End If
 
 
@@ -514,6 +524,7 @@ Partial Public Class MainForm
                                 ' CreateSubKey makes sure the key exists. It is then reopened
                                 ' writable for the values below.
                                 Registry = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
+                                Registry.Close()
                             Catch
                             End Try
                             Registry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, True)
@@ -572,6 +583,7 @@ Partial Public Class MainForm
                 chWorkOffline.Checked = True
                 Me.GCLogirani.Visible = False
                 Me.lblPrijava.Visible = False
+                PopulateZaKorisnika()
             End If
             Cursor.Current = Windows.Forms.Cursors.Default
         Catch xError As HttpException
@@ -586,6 +598,8 @@ Partial Public Class MainForm
                 If secEx.InnerException.ToString.Contains("when verifying security for the message") Then
                     WarningMessage("Vrijeme na vašem računaru nije u skladu sa vremenom na centralnom lorneTra Cloud serveru." & vbCrLf & _
                                     "Molimo podesite vrijeme na računaru i ponovo pokušajte prijavu.")
+                Else
+                    WarningMessage(secEx.Message)
                 End If
             Else
                 WarningMessage(secEx.Message)

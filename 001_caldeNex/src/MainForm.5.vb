@@ -161,7 +161,7 @@ Partial Public Class MainForm
             End If
         End If
 
-        If Not putDoServe.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
+        If putDoServe <> "" AndAlso Not putDoServe.EndsWith(System.IO.Path.DirectorySeparatorChar) Then
             putDoServe = putDoServe & "\"
         End If
 
@@ -198,6 +198,7 @@ Partial Public Class MainForm
         Try
             dir_Provjere = New System.IO.DirectoryInfo(putDoFajlaAzuriranja)
             If dir_Provjere.Exists Then
+                If fswNgen IsNot Nothing Then fswNgen.Dispose()
                 fswNgen = New System.IO.FileSystemWatcher
                 fswNgen.Path = putDoFajlaNgen
                 fswNgen.Filter = "ngenisi.txt"
@@ -209,9 +210,14 @@ Partial Public Class MainForm
         End Try
     End Sub
     Private Sub fswNgen_Deleted(sender As Object, e As System.IO.FileSystemEventArgs) Handles fswNgen.Deleted
+        ' The watcher raises this on a pool thread; the grid is written on the UI thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New System.IO.FileSystemEventHandler(AddressOf fswNgen_Deleted), sender, e)
+            Exit Sub
+        End If
         _zaTimerKraj = True
         gSekundi = 1
-        Me.AdvBand.SetRowCellValue(0, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
+        Me.AdvBand.SetRowCellValue(_tmrRowIndex, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
         If _tmrRowIndex <> Int32.MinValue Then
             Me.AdvBand.SetRowCellValue(_tmrRowIndex, colStatus, "OK (" & curUpdateVerzija & ")")
         End If
@@ -319,16 +325,21 @@ Partial Public Class MainForm
 
                 End Try
             End If
+            NGProcess.Dispose()
         End If
 
     End Sub
 
     Private Sub NgenisanjeCallBack(ByVal rezultat As IAsyncResult)
-        ' This runs on a pool thread. It only raises _zaTimerKraj, and the next timer tick
-        ' finishes the UI.
+        ' This is called on a pool thread and writes the grid on the UI thread. It raises
+        ' _zaTimerKraj, and the next timer tick finishes the UI.
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncCallback(AddressOf NgenisanjeCallBack), rezultat)
+            Exit Sub
+        End If
         _zaTimerKraj = True
         gSekundi = 1
-        Me.AdvBand.SetRowCellValue(0, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
+        Me.AdvBand.SetRowCellValue(_tmrRowIndex, Me.colSlikaNaziv, Me.RepositoryItemProgressBar1.Maximum)
         ' The status cell is written only when _tmrRowIndex is not Int32.MinValue.
         If _tmrRowIndex <> Int32.MinValue Then
             Me.AdvBand.SetRowCellValue(_tmrRowIndex, colStatus, "OK (" & curUpdateVerzija & ")")
@@ -338,8 +349,9 @@ Partial Public Class MainForm
     Private Sub LokalniTimerTick()
         Dim i As New UpdateUIDelegat(AddressOf UpdateNGENProgress)
         gSekundi += 1
-        ' Invoke runs UpdateNGENProgress synchronously on the timer thread, not on the UI thread.
-        i.Invoke(gSekundi, _zaTimerKraj)
+        ' UpdateNGENProgress runs on the UI thread, which owns the grid (marshalled through the form:
+        ' the grid's tab page may not have been shown yet).
+        If Me.InvokeRequired Then Me.Invoke(i, gSekundi, _zaTimerKraj) Else i.Invoke(gSekundi, _zaTimerKraj)
     End Sub
     Private Sub UpdateNGENProgress(ByVal Procenat As Integer, ByVal JeLiKraj As Boolean)
         If JeLiKraj Then
@@ -558,6 +570,7 @@ Partial Public Class MainForm
             dataSet = msvcComm.TraziPrijateljeZahtjev(Username, Email)
             msvcComm.Close()
         Catch ex As Exception
+            msvcComm.Abort()
             WarningMessage(ex.Message)
 
         End Try
@@ -630,6 +643,7 @@ Partial Public Class MainForm
             End If
 
         Catch ex As Exception
+            msvcComm.Abort()
             WarningMessage(ex.Message)
         End Try
 

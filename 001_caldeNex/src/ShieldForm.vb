@@ -144,8 +144,15 @@ Public Class ShieldForm
         klijentCl.Endpoint.Address = New EndpointAddress(GetManagementURI("CloudKorisnici"))
 
 
-        rez = klijentCl.ResendEmailToVerifyUser(MyUserName)
-        klijentCl.Close()
+        Try
+            rez = klijentCl.ResendEmailToVerifyUser(MyUserName)
+            klijentCl.Close()
+        Catch ex As Exception
+            ' The server cannot be reached or fails: it could not send.
+            klijentCl.Abort()
+            WarningMessage(odgovorServisa3)
+            Exit Sub
+        End Try
 
         ' 0 means the email was sent. -1 means the server could not determine the location. Any
         ' other value means it could not send.

@@ -29,6 +29,7 @@ Public Class classPrijateljiPoruke
             localList = cs.Prijatelji_ListaNovihZahtjeva(ZaUserName)
             cs.Close()
         Catch ex As Exception
+            cs.Abort()
         End Try
 
         ' Blocks this thread until the form's handler returns.

@@ -73,19 +73,20 @@ Public Class classSat
                 cc.Endpoint.Address = New ServiceModel.EndpointAddress(GetManagementURI("CloudCommon"))
                 Dim Verzija As String = String.Empty
 
-                ' Thread.Name can be set only once, hence the check. The name makes CallClient use
-                ' the status delegate.
+                ' Thread.Name can be set only once, hence the check. CallClient is given the
+                ' status name itself, because a pool thread may carry another name.
                 If Threading.Thread.CurrentThread.Name = Nothing Then Threading.Thread.CurrentThread.Name = "OnLineCheck"
 
                 Try
                     Verzija = cc.CloudStatus
                     cc.Close()
-                    CallClient(Threading.Thread.CurrentThread.Name, Verzija, (IntervalPrijatelja).ToString)
+                    CallClient("OnLineCheck", Verzija, (IntervalPrijatelja).ToString)
                     If IntervalPrijatelja >= 30 Then IntervalPrijatelja = 0
                 Catch ex As Exception
+                    cc.Abort()
                     IntervalPrijatelja = 0
                     provjeraStatusaInterval = 0
-                    CallClient(Threading.Thread.CurrentThread.Name, "0.0.0.0", "")
+                    CallClient("OnLineCheck", "0.0.0.0", "")
                 End Try
             Else
                 provjeraStatusaInterval += 1
@@ -111,7 +112,7 @@ Public Class classSat
             Dim Vrijeme As String
 
             Vrijeme = FormatDateTime(Now, DateFormat.LongTime)
-            CallClient(Threading.Thread.CurrentThread.Name, Vrijeme, "")
+            CallClient("Sat", Vrijeme, "")
         Catch ex As Exception
         Finally
             If Not ts.enabled = True Then

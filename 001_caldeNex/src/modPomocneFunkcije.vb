@@ -434,7 +434,7 @@ Module modPomocneFunkcije
     Dim Rezultat As String = ""
     If IsDBNull(Ulaz) Then
       Rezultat = ""
-    ElseIf Ulaz = Nothing Then
+    ElseIf Ulaz Is Nothing Then
       Rezultat = ""
     Else
       Rezultat = Ulaz.ToString

@@ -42,7 +42,7 @@ Namespace My
             End Get
         End Property
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://download.vendor.example/HOTFIX/")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://download.vendor.example/HOTFIX/")>  _
         Public ReadOnly Property HOTFIXURI() As String
             Get
                 Return CType(Me("HOTFIXURI"),String)
