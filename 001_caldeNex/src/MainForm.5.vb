@@ -514,6 +514,7 @@ Partial Public Class MainForm
             msvcComm.Close()
             If Vrsta = 1 AndAlso chatServerStatus Then glClass.server.AddContact(Zahtjev, user, Kontakt)
         Catch ex As Exception
+            msvcComm.Abort()
             WarningMessage(ex.Message)
         End Try
         tmrContactUpdate_Tick(Nothing, EventArgs.Empty)
