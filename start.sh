@@ -2,7 +2,7 @@
 # Starts the stand-in server and lorneTra EKI (under Xvfb when no display is set).
 set -e
 cd "$(dirname "$0")"
-[ -f 001_caldeNex/src/bin/Debug/caldeNex.exe ] || dotnet build lorneTra.sln -nologo -v q
+[ -f caldeNex/src/bin/Debug/caldeNex.exe ] || dotnet build lorneTra.sln -nologo -v q
 export MONO_IOMAP=all MONO_MANAGED_WATCHER=1 MONO_THREADS_PER_CPU=16
 SERVER=stubs/Server/bin/Debug
 mono $SERVER/StandInServer.exe > /tmp/standin-server.log &
@@ -14,7 +14,7 @@ APPS="$HOME/lorneTraApps"
 [ -f "$APPS/LineWin/LineWin.exe" ] || mono stubs/App/bin/Debug/StandInApp.exe --install 'Software\e-Line\LineWin' 1.0 "$APPS/LineWin" LineWin.exe
 [ -f "$APPS/Empanda/Empanda.exe" ] || mono stubs/App/bin/Debug/StandInApp.exe --install 'Software\e-Line\Empanda' 2.0 "$APPS/Empanda" Empanda.exe
 if [ -n "$DISPLAY" ]; then
-  mono 001_caldeNex/src/bin/Debug/caldeNex.exe
+  mono caldeNex/src/bin/Debug/caldeNex.exe
 else
-  xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & trayer --edge bottom --align right --height 28 & sleep 1; mono 001_caldeNex/src/bin/Debug/caldeNex.exe'
+  xvfb-run -a -s "-screen 0 1280x1024x24" bash -c 'openbox & trayer --edge bottom --align right --height 28 & sleep 1; mono caldeNex/src/bin/Debug/caldeNex.exe'
 fi

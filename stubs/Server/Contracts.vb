@@ -1,5 +1,5 @@
 ' Stand-in for the server side of the cloud's WCF contracts ICloudCommon and ICloudKorisnici
-' (client side: 001_caldeNex/src/Cloud/Management). Same contract names, namespace, actions and
+' (client side: caldeNex/src/Cloud/Management). Same contract names, namespace, actions and
 ' parameters as the client, only the operations the program calls.
 
 <ServiceContract(Name:="ICloudCommon", [Namespace]:="http://tempuri.org/")>
