@@ -84,8 +84,8 @@ Public Class classNewsFeed
         ts.tmr = New Threading.Timer(AddressOf PokreniNewsFeed, ts, 1000, 1000)
         ts.enabled = True
 
-        ' Created stopped (-1 means no due time). It starts only once an item has been loaded.
-        tsFeed.tmr = New Threading.Timer(AddressOf UpdateText, tsFeed, -1, -1)
+        ' Created stopped (no due time). It starts only once an item has been loaded.
+        tsFeed.tmr = New Threading.Timer(AddressOf UpdateText, tsFeed, Timeout.Infinite, Timeout.Infinite)
         tsFeed.enabled = False
 
     End Sub
@@ -97,7 +97,7 @@ Public Class classNewsFeed
             ' the last pass.
             If ts.enabled Then
                 ts.enabled = False
-                ts.tmr.Change(-1, -1)
+                ts.tmr.Change(Timeout.Infinite, Timeout.Infinite)
             End If
 
             trenutnaVijest += 1
@@ -148,7 +148,7 @@ Public Class classNewsFeed
             If trenutnoPonavljanje > brojPonavljanjaJedneVijesti Then
                 If tsFeed.enabled Then
                     tsFeed.enabled = False
-                    tsFeed.tmr.Change(-1, -1)
+                    tsFeed.tmr.Change(Timeout.Infinite, Timeout.Infinite)
                 End If
 
                 If Not ts.enabled Then

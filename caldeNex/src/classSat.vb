@@ -59,7 +59,7 @@ Public Class classSat
                 tsS.enabled = False
                 ' Stop the timer while this tick runs so a slow service call cannot overlap the
                 ' next tick. Finally restarts it, even after an exception.
-                tsS.tmr.Change(-1, -1)
+                tsS.tmr.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
             End If
             IntervalPrijatelja += 1
             ' The service is called only when this counter is 0. It then counts up to 24 and
@@ -106,7 +106,7 @@ Public Class classSat
         Try
             If ts.enabled = True Then
                 ts.enabled = False
-                ts.tmr.Change(-1, -1)
+                ts.tmr.Change(Threading.Timeout.Infinite, Threading.Timeout.Infinite)
             End If
 
             Dim Vrijeme As String
