@@ -140,16 +140,14 @@ Partial Public Class MainForm
                 putDoServe = regKey.GetValue("ApplicationPath").ToString
 
                 'Replaceovanje Program files (x86) sa Program Files
-                Dim pom As String = putDoServe
                 If ModPomocneFunkcije.VerzijaOSa() = "x64" Then
-                    If pom.Contains("(x86)") Then
+                    If putDoServe.Contains("(x86)") Then
                         ' Drops " (x86)" including the space before it. For example, "C:\Program
                         ' Files (x86)\LineWin\" becomes "C:\Program Files" & "\LineWin\", which
                         ' gives "C:\Program Files\LineWin\".
-                        Dim stari As String = pom.Substring(0, pom.IndexOf("(") - 1)
-                        Dim novi As String = pom.Substring(pom.IndexOf(")") + 1)
-                        pom = stari & novi
-                        putDoServe = pom
+                        Dim stari As String = putDoServe.Substring(0, putDoServe.IndexOf("(") - 1)
+                        Dim novi As String = putDoServe.Substring(putDoServe.IndexOf(")") + 1)
+                        putDoServe = stari & novi
                     End If
                 End If
 
@@ -173,10 +171,10 @@ Partial Public Class MainForm
             cmdLine = cmdLine & " install "
             cmdLine = cmdLine & """" & putDoServe & "LineWin.exe" & """"
 
-            Dim cttr As String = putDoServe & "NG.bat"
+            Dim putDoBatFajla As String = putDoServe & "NG.bat"
 
             Try
-                System.IO.File.WriteAllText(cttr, cmdLine)
+                System.IO.File.WriteAllText(putDoBatFajla, cmdLine)
             Catch ex As Exception
 
             End Try
@@ -255,13 +253,11 @@ Partial Public Class MainForm
 
 
                 'Replaceovanje Program files (x86) sa Program Files
-                Dim pom As String = putDoServe
                 If ModPomocneFunkcije.VerzijaOSa() = "x64" Then
-                    If pom.Contains("(x86)") Then
-                        Dim stari As String = pom.Substring(0, pom.IndexOf("(") - 1)
-                        Dim novi As String = pom.Substring(pom.IndexOf(")") + 1)
-                        pom = stari & novi
-                        putDoServe = pom
+                    If putDoServe.Contains("(x86)") Then
+                        Dim stari As String = putDoServe.Substring(0, putDoServe.IndexOf("(") - 1)
+                        Dim novi As String = putDoServe.Substring(putDoServe.IndexOf(")") + 1)
+                        putDoServe = stari & novi
                     End If
                 End If
 
@@ -285,7 +281,7 @@ Partial Public Class MainForm
             cmdLine = cmdLine & " install "
             cmdLine = cmdLine & """" & putDoServe & "LineWin.exe" & """"
 
-            Dim cttr As String = putDoServe & "NG.bat"
+            Dim putDoBatFajla As String = putDoServe & "NG.bat"
             Dim batCreated As Boolean = False
 
             Dim NGProcess As New Process
@@ -294,14 +290,14 @@ Partial Public Class MainForm
             'Ne moze da kreira bat fajl zbog toga sto nema adminis.prava
             'Napravio sam "hack" i na taj nacin zaobisao ovaj problem.
             Try
-                System.IO.File.WriteAllText(cttr, cmdLine)
+                System.IO.File.WriteAllText(putDoBatFajla, cmdLine)
                 batCreated = True
             Catch ex As Exception
 
             End Try
 
             If batCreated Then
-                NGProcess.StartInfo.FileName = cttr
+                NGProcess.StartInfo.FileName = putDoBatFajla
                 If System.Environment.OSVersion.Version.Major >= 6 Then    ' Windows Vista or higher
                     ' The runas verb only takes effect with UseShellExecute = True.
                     NGProcess.StartInfo.Verb = "runas"
@@ -317,8 +313,7 @@ Partial Public Class MainForm
                     ' NgenisanjeCallBack runs only after that. If Start throws, for example
                     ' because the elevation prompt is declined, the exception is swallowed and the
                     ' callback still writes the OK status.
-                    Dim ngstarted As Boolean = NGProcess.Start
-                    If (ngstarted) Then
+                    If NGProcess.Start() Then
                         NGProcess.WaitForExit()
                     End If
                 Catch ex As Exception
@@ -907,8 +902,8 @@ Partial Public Class MainForm
         Dim mesec As String = DateAndTime.Month(Now)
         If mesec.Length = 1 Then mesec = "0" & mesec
 
-        Dim godina As String = DateAndTime.Year(Now) & mesec
-        Dim pom As String = zaKoga & godina & ".txt"
+        Dim period As String = DateAndTime.Year(Now) & mesec
+        Dim pom As String = zaKoga & period & ".txt"
         Try
             Dim fajlSource As String = System.IO.File.ReadAllText(gMyDocFolder & pom)
             ' Pipe characters (Chr 124) in the stored history are shown as spaces.
@@ -986,7 +981,7 @@ Partial Public Class MainForm
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         Dim tvURL As String = "https://get.teamviewer.com/YOUR_MODULE_ID"
-        Dim tvFajl As String = (My.Application.Info.DirectoryPath) & "\TeamViewerQS_15.exe"
+        Dim tvFajl As String = My.Application.Info.DirectoryPath & "\TeamViewerQS_15.exe"
 
         Try
             ' The remote-support executable is expected next to the launcher. If it cannot be

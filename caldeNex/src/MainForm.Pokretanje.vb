@@ -311,7 +311,6 @@ Partial Public Class MainForm
             Dim tmpPrincipal As System.Web.ClientServices.ClientRolePrincipal
             tmpPrincipal = System.Threading.Thread.CurrentPrincipal
             Dim tmpFormClientIdentity As System.Web.ClientServices.ClientFormsIdentity = System.Threading.Thread.CurrentPrincipal.Identity
-            Dim isValid As Boolean = tmpFormClientIdentity.IsAuthenticated
             gUserName = tmpFormClientIdentity.Name
             lblPrijavljeniKorisnik.Visible = True
             If lblJezik.Text = "English" Then

@@ -138,19 +138,19 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub PrijavaOdjava()
         If String.IsNullOrWhiteSpace(gUserName) Then
-            Dim Registry As Microsoft.Win32.RegistryKey
-            ' If the key does not exist, Registry is Nothing and the reads below throw. The empty
+            Dim regKey As Microsoft.Win32.RegistryKey
+            ' If the key does not exist, regKey is Nothing and the reads below throw. The empty
             ' Catch then leaves both fields unchanged.
-            Registry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, False)
+            regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, False)
             Try
                 ' Both values are read in one Try, so a failure reading AutoLogon also skips
                 ' reading UID.
-                Me.chkAutoLogon.Checked = CBool(Registry.GetValue("AutoLogon", False).ToString)
-                Me.txtuserName.Text = CStr((Registry.GetValue("UID").ToString))
+                Me.chkAutoLogon.Checked = CBool(regKey.GetValue("AutoLogon", False).ToString)
+                Me.txtuserName.Text = regKey.GetValue("UID").ToString
             Catch ex As Exception
             End Try
-            If Registry IsNot Nothing Then
-                Registry.Close()
+            If regKey IsNot Nothing Then
+                regKey.Close()
             End If
             Me.txtPassword.Text = String.Empty
             Me.GCLogirani.Location = New Point((Me.Width - Me.GCLogirani.Width) \ 2, (Me.Height - Me.GCLogirani.Height) \ 2)
@@ -360,21 +360,21 @@ Partial Public Class MainForm
 
     Private Sub PronadjiFirmuSaKojomJeZadnjeRadjeno()
         Dim sFirmaID As String = String.Empty
-        Dim Registry As Microsoft.Win32.RegistryKey
-        Registry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryNameEDI, False)
+        Dim regKey As Microsoft.Win32.RegistryKey
+        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryNameEDI, False)
         Dim bazniNaziv As String
         Dim lokacija As Integer = 0
         Try
             ' If the key is missing or the name is shorter than 5 characters, the Catch clears
             ' bazniNaziv and the first row is used.
-            bazniNaziv = CStr((Registry.GetValue("DatabaseName")))
+            bazniNaziv = CStr(regKey.GetValue("DatabaseName"))
             ' The company ID is whatever follows the first 5 characters, for example "ABCDE42"
             ' gives "42".
             sFirmaID = bazniNaziv.Substring(5)
         Catch err As Exception
             bazniNaziv = String.Empty
         End Try
-        If Registry IsNot Nothing Then Registry.Close()
+        If regKey IsNot Nothing Then regKey.Close()
 
         If GVFirmeKorisnik.RowCount > 0 Then
             If String.IsNullOrWhiteSpace(bazniNaziv) Then
@@ -493,7 +493,6 @@ Partial Public Class MainForm
                         Me.lblZaboraviliLozinku.Visible = False
                         Dim myRole As ClientRolePrincipal = Thread.CurrentPrincipal
                         Dim myIdentity As ClientFormsIdentity = Thread.CurrentPrincipal.Identity
-                        Dim flaz As Boolean = myIdentity.IsAuthenticated
                         ' The name comes from the authenticated identity, not from the text the
                         ' user typed.
                         gUserName = myIdentity.Name
@@ -519,25 +518,25 @@ Partial Public Class MainForm
 
                         'Snimi autentikaciju u registry ako je potrebno
                         If vrstaLogona = 0 Then
-                            Dim Registry As Microsoft.Win32.RegistryKey
+                            Dim regKey As Microsoft.Win32.RegistryKey
                             Try
                                 ' CreateSubKey makes sure the key exists. It is then reopened
                                 ' writable for the values below.
-                                Registry = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
-                                Registry.Close()
+                                regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(gRegistryName)
+                                regKey.Close()
                             Catch
                             End Try
-                            Registry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, True)
+                            regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(gRegistryName, True)
                             ' Auto sign-in is stored only when Remember Me is also checked.
-                            Registry.SetValue("AutoLogon", CBool(Me.chkAutoLogon.Checked And Me.cbZapamtiMe.Checked))
-                            Registry.SetValue("UID", gUserName)
+                            regKey.SetValue("AutoLogon", Me.chkAutoLogon.Checked And Me.cbZapamtiMe.Checked)
+                            regKey.SetValue("UID", gUserName)
                             If String.IsNullOrWhiteSpace(gPassword) Then
-                                Registry.SetValue("PWD", String.Empty)
+                                regKey.SetValue("PWD", String.Empty)
                             Else
-                                Registry.SetValue("PWD", EncryptString(gPassword))
+                                regKey.SetValue("PWD", EncryptString(gPassword))
                             End If
-                            If Registry IsNot Nothing Then
-                                Registry.Close()
+                            If regKey IsNot Nothing Then
+                                regKey.Close()
                             End If
                         End If
                         ' The company list is filled only after gUserName and gPassword are set,

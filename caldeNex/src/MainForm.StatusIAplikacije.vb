@@ -34,9 +34,9 @@ Partial Public Class MainForm
                         End If
                     End If
                     If sMsg.GetLength(0) > 1 Then
-                        ErrorLogMyDoc("CloudStatus", sMsg(1).ToString)
+                        ErrorLogMyDoc("CloudStatus", sMsg(1))
                         StatusBarDoleLijevoMaloSamoDuze.Visible = True
-                        StatusBarDoleLijevoMaloSamoDuze.Text = sMsg(1).ToString
+                        StatusBarDoleLijevoMaloSamoDuze.Text = sMsg(1)
                     End If
                 ElseIf sVer.StartsWith("OnLine") Then
                     ConnectivityStatus.IsOffline = False
@@ -54,14 +54,14 @@ Partial Public Class MainForm
                     ' into the status text and the second is the online count, so it must be
                     ' present. A third part shows the maintenance notice.
                     Dim sMsg As String() = sVer.Split("|")
-                    ToolStripStatusLabel1.Text = "lorneTra Cloud Server-" & sMsg(0).ToString
+                    ToolStripStatusLabel1.Text = "lorneTra Cloud Server-" & sMsg(0)
                     If lblJezik.Text = "English" Then
-                        lblUkupnoOnline.Text = "Trenutno OnLine: " & sMsg(1).ToString
+                        lblUkupnoOnline.Text = "Trenutno OnLine: " & sMsg(1)
                     Else
-                        lblUkupnoOnline.Text = "Currently OnLine: " & sMsg(1).ToString
+                        lblUkupnoOnline.Text = "Currently OnLine: " & sMsg(1)
                     End If
                     If sMsg.GetLength(0) > 2 Then
-                        lblMaintenance.Text = sMsg(2).ToString
+                        lblMaintenance.Text = sMsg(2)
                         lblMaintenance.Visible = True
                     End If
                 Else
@@ -122,14 +122,14 @@ Partial Public Class MainForm
                     End If
                 End If
                 Dim sMsg As String() = sVer.Split("|")
-                ToolStripStatusLabel1.Text = "lorneTra Cloud Server-" & sMsg(0).ToString
+                ToolStripStatusLabel1.Text = "lorneTra Cloud Server-" & sMsg(0)
                 If lblJezik.Text = "English" Then
-                    lblUkupnoOnline.Text = "Trenutno OnLine: " & sMsg(1).ToString
+                    lblUkupnoOnline.Text = "Trenutno OnLine: " & sMsg(1)
                 Else
-                    lblUkupnoOnline.Text = "Currently OnLine: " & sMsg(1).ToString
+                    lblUkupnoOnline.Text = "Currently OnLine: " & sMsg(1)
                 End If
                 If sMsg.GetLength(0) > 2 Then
-                    lblMaintenance.Text = sMsg(2).ToString
+                    lblMaintenance.Text = sMsg(2)
                     lblMaintenance.Visible = True
                 End If
             Else
@@ -137,7 +137,7 @@ Partial Public Class MainForm
             End If
         End If
     End Sub
-    Public Sub UpdateProgress(Aplikacija As String, progreSS As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
+    Public Sub UpdateProgress(Aplikacija As String, progres As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
         Dim iR As Integer
         If sMessage = "END" Then
 
@@ -249,11 +249,11 @@ Partial Public Class MainForm
             ElseIf sMessage = "progresbar" Then
                 ' Progress is always drawn on the Line.WIN row, whichever application sent it.
                 iR = AdvBand.LocateByValue(0, colAplikacija, "Line.WIN")
-                If progreSS > 50 Then 'Ako je 50, znači da se nalazi u direktoriju za NGEN. Klijent je već premješten
+                If progres > 50 Then 'Ako je 50, znači da se nalazi u direktoriju za NGEN. Klijent je već premješten
                     bIdeNgen = True
                 End If
                 If iR <> Int32.MinValue Then
-                    AdvBand.SetRowCellValue(iR, colSlikaNaziv, progreSS)
+                    AdvBand.SetRowCellValue(iR, colSlikaNaziv, progres)
                 End If
             End If
 

@@ -80,7 +80,7 @@ Public Class classSat
                 Try
                     Verzija = cc.CloudStatus
                     cc.Close()
-                    CallClient("OnLineCheck", Verzija, (IntervalPrijatelja).ToString)
+                    CallClient("OnLineCheck", Verzija, IntervalPrijatelja.ToString)
                     If IntervalPrijatelja >= 30 Then IntervalPrijatelja = 0
                 Catch ex As Exception
                     cc.Abort()

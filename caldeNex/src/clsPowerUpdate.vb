@@ -9,7 +9,7 @@ Imports Microsoft.Win32
 ''' MainForm.UpdateProgress on the UI thread.
 ''' </summary>
 Public Class clsPowerUpdate
-    Private Delegate Sub CallClientUpdate(Aplikacija As String, progreSS As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
+    Private Delegate Sub CallClientUpdate(Aplikacija As String, progres As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
 
     Private _clientApp As MainForm
     Private _callClient As CallClientUpdate
@@ -96,9 +96,9 @@ Public Class clsPowerUpdate
         End Using
     End Sub
 
-    Private Sub CallClient(Aplikacija As String, progreSS As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
+    Private Sub CallClient(Aplikacija As String, progres As Integer, UkupnaVelicina As Integer, sMessage As String, DodatnaPoruka As String)
         Try
-            _clientApp.Invoke(_callClient, New Object() {Aplikacija, progreSS, UkupnaVelicina, sMessage, DodatnaPoruka})
+            _clientApp.Invoke(_callClient, New Object() {Aplikacija, progres, UkupnaVelicina, sMessage, DodatnaPoruka})
         Catch ex As InvalidOperationException
             ' The form is closed: nobody is left to show the progress.
         End Try

@@ -25,21 +25,16 @@ Module modPomocneFunkcije
 
   Friend Function GetFirmaUri(ByVal Servis As String) As String
     'vraca uri firme
-    Dim KorisnickoIme As String = String.Empty
-    Dim result As String = "https://www.vendor.example/bl/" & Servis & ".svc"
-    Return result
+    Return "https://www.vendor.example/bl/" & Servis & ".svc"
   End Function
 
   Friend Function GetManagementURI(ByVal Servis As String) As String
     'vraca startni uri
-    Dim KorisnickoIme As String = String.Empty
-    Dim result As String = OSNOVNIURI & Servis & ".svc"
-    Return result
+    Return OSNOVNIURI & Servis & ".svc"
   End Function
 
   Friend Function UnZip_MemoryStream(ByVal MS As System.IO.MemoryStream) As DataSet
     Dim UnzipedFile As String = ""
-    Dim nDateT = Now
     Dim temp As String = Path.GetTempPath() & "\Export.zip"
     Dim size As Integer = 2048
     Dim data2(2048) As Byte
@@ -60,7 +55,6 @@ Module modPomocneFunkcije
 
     Do Until entry Is Nothing
       FajlIme = System.IO.Path.GetFileName(entry.Name)
-      Dim ext As String = System.IO.Path.GetExtension(FajlIme).Replace(".", "")
       UnzipedFile = System.IO.Path.GetTempPath() & FajlIme
 
       Try
@@ -172,7 +166,6 @@ Module modPomocneFunkcije
     encStream.FlushFinalBlock()
     encStream.Close()
 
-    Dim sb As New System.Text.StringBuilder
 
     Dim buffer() As Byte = ms.ToArray()
     ms.Close()
@@ -210,7 +203,6 @@ Module modPomocneFunkcije
       encStream.FlushFinalBlock()
       encStream.Close()
 
-      Dim sb As New System.Text.StringBuilder
 
       Dim buffer() As Byte = ms.ToArray()
       ms.Close()
