@@ -2,7 +2,7 @@ Imports System.Web.ClientServices
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Jobs 11-13 and the other starts of job 4: start an application, HotFix (F5), the x64 choice,
+''' Start an application, HotFix (F5), the x64 choice,
 ''' the update check from the grid's menu and from the trigger file.
 ''' </summary>
 <TestFixture>

@@ -2,7 +2,7 @@ Imports System.Web.ClientServices
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Jobs 17-22: language, tray, links and the settings window, TeamViewer, window size, news ticker.
+''' Language, tray, links and the settings window, TeamViewer, window size, news ticker.
 ''' </summary>
 <TestFixture>
 Public Class OstaloTests

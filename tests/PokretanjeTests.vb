@@ -6,7 +6,7 @@ Imports Microsoft.Win32
 <Assembly: Apartment(ApartmentState.STA)>
 
 ''' <summary>
-''' Jobs 1-4: start, cloud status, applications list, application updates, each through MainForm
+''' Start, cloud status, applications list, application updates, each through MainForm
 ''' as Sub Main opens it, against the stand-in server.
 ''' </summary>
 <TestFixture>

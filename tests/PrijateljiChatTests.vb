@@ -4,7 +4,7 @@ Imports DevExpress.XtraBars.Alerter
 Imports lorneTra.Cloud.ChatLibrary
 
 ''' <summary>
-''' Jobs 14-16 and 24: friend requests, new requests and answers, chat, through MainForm and the chat
+''' Friend requests, new requests and answers, chat, through MainForm and the chat
 ''' library's IServer against the stand-in server (the other user is driven through the server directly).
 ''' </summary>
 <TestFixture>

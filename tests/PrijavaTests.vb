@@ -4,7 +4,7 @@ Imports System.Web.ClientServices
 Imports Microsoft.Win32
 
 ''' <summary>
-''' Jobs 5-10: log in, location authorisation, auto logon, log out, offline work, companies.
+''' Log in, location authorisation, auto logon, log out, offline work, companies.
 ''' </summary>
 <TestFixture>
 Public Class PrijavaTests
